@@ -1228,7 +1228,7 @@ Public Class CheckStructureClass
                 x1 = x2 + .GateWidth
                 c1.DrawLine(bPen, x2, .p1, x1, .p1)
 
-                If .GateType = RGate.RADIAL Then
+                If .GateType = RGate.type_Radial Then
                     ' The trunnion axis and pins sit 10% in from each side of the bay, drawn as
                     ' circles 2% of the radius.
                     Call c1.DrawLine(g2Pen, 0.1 * x2 + 0.9 * x1, .p1 + .TrunnionHeight, 0.9 * x2 + 0.1 * x1, .p1 + .TrunnionHeight)
@@ -1243,7 +1243,7 @@ Public Class CheckStructureClass
 
                 c1.DrawLine(b3Pen, x2, .p1 + .GateOpening, x1, .p1 + .GateOpening)
 
-                If .GateType = RADIAL Then
+                If .GateType = type_Radial Then
                     c1.DrawLine(b3Pen, x2, .p1 + .TopElev, x1, .p1 + .TopElev)
 
 
@@ -1264,7 +1264,7 @@ Public Class CheckStructureClass
 
                 End If
 
-                If .GateType = RADIAL Then
+                If .GateType = type_Radial Then
                     Call c1.DrawLine(gdPen, 0.9 * x2 + 0.1 * x1, .p1 + .TrunnionHeight, x2, .p1 + .GateOpening) 'lower left radius line
                     Call c1.DrawLine(gdPen, 0.9 * x2 + 0.1 * x1, .p1 + .TrunnionHeight, x2, .p1 + .TopElev) 'upper left radius line
                     Call c1.DrawLine(gdPen, 0.1 * x2 + 0.9 * x1, .p1 + .TrunnionHeight, x1, .p1 + .GateOpening) 'lower right radius line
@@ -2698,9 +2698,9 @@ Public Class CheckStructureClass
             FileClose(FileNumber)
             Return False
         ElseIf value = "F" Then
-            RGate.TemperatureUnits = FAHRENHEIT
+            RGate.TemperatureUnits = cFahrenheit
         ElseIf value = "C" Then
-            RGate.TemperatureUnits = CELSIUS
+            RGate.TemperatureUnits = cCelsius
         Else
             MsgBox("Valid temperature units were not specified.  Data file cannot be loaded.")
             FileClose(FileNumber)
@@ -2881,7 +2881,7 @@ Public Class CheckStructureClass
             For i = 0 To (nGates - 1)
                 ' Types default to radial, so a file without a Gate type row loads as the message
                 ' below says.
-                Gates(i).GateType = RADIAL
+                Gates(i).GateType = type_Radial
             Next
 
             ' Gate rows end at either the submerged rating settings tag or LAST RATING TABLE
@@ -3401,9 +3401,9 @@ Public Class CheckStructureClass
         S = OneParam(n)
         S = UCase(S)
         If S = "F" Then
-            RGate.TemperatureUnits = FAHRENHEIT
+            RGate.TemperatureUnits = cFahrenheit
         ElseIf S = "C" Then
-            RGate.TemperatureUnits = CELSIUS
+            RGate.TemperatureUnits = cCelsius
         Else
             If Not EOF(n) Then
                 MsgBox("Valid temperature units were not specified.  Data file cannot be loaded.")

@@ -56,7 +56,7 @@ Partial Public Class MainForm
 
         ' What the row range means depends on the rating type: discharges in one mode, gate
         ' openings in the other.
-        If RGate.FreeRatingType = RatingType.DischargeAndOpening Then
+        If RGate.FreeRatingType = 0 Then
             ' sender.Name and sender.Text are late-bound, which relies on Option Strict Off.
             Select Case sender.Name
                 Case "TextBox_FreeRowMin"
@@ -81,7 +81,7 @@ Partial Public Class MainForm
     Private Sub ComboBox_FreeRowInc_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
     ComboBox_FreeRowInc.SelectedIndexChanged
         RGate.FileNeedsSaved = True
-        If RGate.FreeRatingType = RatingType.DischargeAndOpening Then
+        If RGate.FreeRatingType = 0 Then
             RGate.FreeFlow_increment = CSng(VB.Val(ComboBox_FreeRowInc.Text))
         Else
             RGate.FreeGate_increment = CSng(VB.Val(ComboBox_FreeRowInc.Text))
@@ -120,7 +120,7 @@ Partial Public Class MainForm
     Private Sub ComboBox_FreePrecision_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
     ComboBox_FreePrecision.SelectedIndexChanged
         RGate.FileNeedsSaved = True
-        If RGate.FreeRatingType = RatingType.DischargeAndRegulationOpening Then
+        If RGate.FreeRatingType = 1 Then
             RGate.FreeFlowPrecision = CSng(ComboBox_FreePrecision.Text)
         Else
             RGate.FreeGateOpeningPrecision = CSng(ComboBox_FreePrecision.Text)
@@ -215,7 +215,7 @@ Partial Public Class MainForm
         ' Openings, and in discharge mode also SetQ, are saved and cleared for every gate.
         ' Unselected gates stay cleared for the whole table, so only the rated gates carry
         ' openings or flows. All are restored after the loops.
-        If RGate.FreeRatingType = RatingType.DischargeAndRegulationOpening Then
+        If RGate.FreeRatingType = 1 Then
             For JGate = 0 To ThisCheck.Gates.Count - 1
                 FirstGuessOpeningVector(JGate) = ThisCheck.Gates(JGate).GateOpening
                 ThisCheck.Gates(JGate).GateOpening = Nothing
@@ -233,7 +233,7 @@ Partial Public Class MainForm
             ' Rows run downward from the max. Example: max 10, increment 0.5 gives 10, 9.5, 9 for
             ' rows 1 to 3.
             row = CSng(CDbl(TextBox_FreeRowMax.Text) - ((IRow - 1) * CDbl(ComboBox_FreeRowInc.Text)))
-            If RGate.FreeRatingType = RatingType.DischargeAndOpening Then
+            If RGate.FreeRatingType = 0 Then
                 QSum = row / QF
             Else
                 SavedGateOpening = row / LF
@@ -242,7 +242,7 @@ Partial Public Class MainForm
                 ' Columns run upward from the minimum upstream depth.
                 column = CSng(CDbl(TextBox_Freey1Min.Text) + ((IColumn - 1) * CDbl(ComboBox_Freey1Increment.Text)))
                 column = CSng(column / LF)
-                If RGate.FreeRatingType = RatingType.DischargeAndRegulationOpening Then
+                If RGate.FreeRatingType = 1 Then
                     If RadioButton_FreeAllGates.Checked Then
                         For GateIndex = 0 To ThisCheck.Gates.Count - 1
                             ThisCheck.Gates(GateIndex).GateOpening = SavedGateOpening
@@ -256,7 +256,7 @@ Partial Public Class MainForm
                     FreeRatingTableData(IRow, IColumn) = ThisCheck.FreeFlow2011
                     If Not ThisCheck.Converged Then FreeRatingTableData(IRow, IColumn) = -1
                 End If
-                If RGate.FreeRatingType = RatingType.DischargeAndOpening Then
+                If RGate.FreeRatingType = 0 Then
                     If RadioButton_FreeAllGates.Checked Then
                         NGates = ThisCheck.Gates.Count
                         For GateIndex = 0 To ThisCheck.Gates.Count - 1
@@ -335,7 +335,7 @@ Partial Public Class MainForm
 
         ThisCheck.UpstreamSection.Depth = SavedFreeFlow
 
-        If RGate.FreeRatingType = RatingType.DischargeAndRegulationOpening Then
+        If RGate.FreeRatingType = 1 Then
             For JGate = 0 To ThisCheck.Gates.Count - 1
                 ThisCheck.Gates(JGate).GateOpening = FirstGuessOpeningVector(JGate)
             Next JGate

@@ -26,7 +26,7 @@ Partial Public Class MainForm
         Dim TempC As Single = TemperatureC(Val(sender.text))
         If TempC <= 0 Or TempC >= 100 Then
             Dim RangeText As String
-            If TemperatureUnits = TemperatureEnum.Celsius Then
+            If TemperatureUnits = cCelsius Then
                 RangeText = "0 to 100°C."
             Else
                 RangeText = "32 to 212°F."
@@ -413,10 +413,10 @@ Partial Public Class MainForm
         ' checked, the shape is left unchanged.
         If RadioButton_TrapezoidalApproach.Checked Then
             Label_BaseWidthApproach.Text = "Base width"
-            ThisCheck.UpstreamSection.Shape = ShapeEnum.Trapezoidal
+            ThisCheck.UpstreamSection.Shape = shape_Trapezoid
         ElseIf RadioButton_RectangularApproach.Checked Then
             Label_BaseWidthApproach.Text = "Width"
-            ThisCheck.UpstreamSection.Shape = ShapeEnum.Rectangular
+            ThisCheck.UpstreamSection.Shape = shape_Rectangle
         End If
         Label_SideSlopeApproach.Visible = RadioButton_TrapezoidalApproach.Checked
         TextBox_Z1.Visible = RadioButton_TrapezoidalApproach.Checked
@@ -432,10 +432,10 @@ Partial Public Class MainForm
         ' rectangular also lands here.
         If RadioButton_TrapezoidalTailwater.Checked Then
             Label_BaseWidthTailwater.Text = "Base width"
-            ThisCheck.DownstreamSection.Shape = ShapeEnum.Trapezoidal
+            ThisCheck.DownstreamSection.Shape = shape_Trapezoid
         ElseIf RadioButton_RectangularTailwater.Checked Then
             Label_BaseWidthTailwater.Text = "Width"
-            ThisCheck.DownstreamSection.Shape = ShapeEnum.Rectangular
+            ThisCheck.DownstreamSection.Shape = shape_Rectangle
         End If
         Label_SideSlopeTailwater.Visible = RadioButton_TrapezoidalTailwater.Checked
         TextBox_Z3.Visible = RadioButton_TrapezoidalTailwater.Checked

@@ -174,6 +174,7 @@ Partial Public Class MainForm
     Public flagDrawApproach As Boolean
     Public flagDrawGates As Boolean
     Public flagDrawTailwater As Boolean
+    Public LastTab As Integer
 
 
     ''' <summary>
