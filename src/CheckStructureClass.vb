@@ -239,8 +239,8 @@ Public Class CheckStructureClass
                     Exit Do
                 End If
 
-                ' determine relative convergence error
-                RelError = (QresultPrev - QFFprev) / QresultPrev
+                ' determine relative convergence error; a zero total ends the loop below
+                If QresultPrev <> 0 Then RelError = (QresultPrev - QFFprev) / QresultPrev
 
                 If RelError <> 0 Then
                     ' Damping. When the error flips sign and grows, the iteration is oscillating,

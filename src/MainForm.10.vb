@@ -624,6 +624,11 @@ Partial Public Class MainForm
 
             Me.Text = ProgName
 
+            ThisFilename = ""
+            GatesSelected = False
+            ListBox_Gates.Items.Clear()
+            ListBox_GatesToRate.Items.Clear()
+            ListBox_FreeGatesToRate.Items.Clear()
             ThisCheck.Gates.Clear()
 
 

@@ -666,7 +666,7 @@ Partial Public Class MainForm
     Private Sub ButtonPrintGate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_PrintGate.Click, Button_ClipGate.Click
         Dim temp As String
         'might as well update results if not already performed
-        Button_ComputeGate_Click(sender, e)
+        Button_ComputeGate2011_Click(sender, e)
         temp = RGate.ThisCheck.GateReport
         'build title for Gate report:
         temp &= Chr(13) & Chr(10)

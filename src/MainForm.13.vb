@@ -519,7 +519,7 @@ Partial Public Class MainForm
         MenuExportTabs.Checked = ExportWithTabsSetting
 
         Dim s As String
-        s = RatingReport()
+        If TabControl1.SelectedTab Is TabPage5 Then s = FreeRatingReport() Else s = RatingReport()
         s = ExpandTabs(s, 8)
         Clipboard.SetDataObject(s, True)
 
@@ -532,7 +532,7 @@ Partial Public Class MainForm
         MenuExportTabs.Checked = ExportWithTabsSetting
 
         Dim s As String
-        s = RatingReport()
+        If TabControl1.SelectedTab Is TabPage5 Then s = FreeRatingReport() Else s = RatingReport()
         Clipboard.SetDataObject(s, True)
 
     End Sub
@@ -673,7 +673,7 @@ Partial Public Class MainForm
             Button_FreeComputeRating.Text = "Compute Gate Settings..."
             LabelFreePrecisionUnits.Text = UnitsLabelMaster.Text
             LabelFreeDepthIncUnits.Text = UnitsLabelMaster.Text
-            ComboBox_FreePrecision.Text = CStr(FreeFlowPrecision)
+            ComboBox_FreePrecision.Text = CStr(FreeGateOpeningPrecision)
             ComboBox_FreeRowInc.Text = CStr(FreeFlow_increment)
             TextBox_FreeRowMax.Text = CStr(FreeFlow_max * QF)
             TextBox_FreeRowMin.Text = CStr(FreeFlow_min * QF)
@@ -685,7 +685,7 @@ Partial Public Class MainForm
             Button_FreeComputeRating.Text = "Compute Total Discharges..."
             LabelFreePrecisionUnits.Text = FlowAbbrev(FlowUnits)
             LabelFreeDepthIncUnits.Text = UnitsLabelMaster.Text
-            ComboBox_FreePrecision.Text = CStr(FreeGateOpeningPrecision)
+            ComboBox_FreePrecision.Text = CStr(FreeFlowPrecision)
             ComboBox_FreeRowInc.Text = CStr(FreeGate_increment)
             TextBox_FreeRowMax.Text = CStr(FreeGate_max * LF)
             TextBox_FreeRowMin.Text = CStr(FreeGate_min * LF)

@@ -100,6 +100,7 @@ Partial Public Class MainForm
                     Gr = .TrunnionHeight * OldLF / LF
                     .p1 = .p1 * OldLF / LF
                     .y3 = .y3 * OldLF / LF
+                    .SetQ = .SetQ * OldQF / QF
                     ' Both branches assign the same two converted values. Only the order differs,
                     ' chosen by comparing the new radius with the trunnion height before that
                     ' height is scaled.
@@ -116,6 +117,12 @@ Partial Public Class MainForm
             With ThisCheck
                 .BedDrop = .BedDrop * OldLF / LF
                 .L3 = .L3 * OldLF / LF
+                .UpstreamSection.BottomWidth = .UpstreamSection.BottomWidth * OldLF / LF
+                .UpstreamSection.MaxDepth = .UpstreamSection.MaxDepth * OldLF / LF
+                .UpstreamSection.Depth = .UpstreamSection.Depth * OldLF / LF
+                .DownstreamSection.BottomWidth = .DownstreamSection.BottomWidth * OldLF / LF
+                .DownstreamSection.MaxDepth = .DownstreamSection.MaxDepth * OldLF / LF
+                .DownstreamSection.Depth = .DownstreamSection.Depth * OldLF / LF
 
                 'take the extra measure of trying to convert the water temperature also.  What the heck too....
                 If (OriginalTemperatureUnits = 0) And (TemperatureUnits = 1) Then

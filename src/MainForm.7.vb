@@ -375,6 +375,7 @@ Partial Public Class MainForm
             Do While k < ThisCheck.Gates.Count
                 ListBox_Gates.Items.Item(k) = GateType_string(ThisCheck.Gates.Item(k).GateType) & " Gate " & k + 1
                 ListBox_GatesToRate.Items.Item(k) = GateType_string(ThisCheck.Gates.Item(k).GateType) & " Gate " & k + 1
+                ListBox_FreeGatesToRate.Items.Item(k) = GateType_string(ThisCheck.Gates.Item(k).GateType) & " Gate " & k + 1
                 ' GateNum is 1-based and must match the list box label.
                 ThisCheck.Gates.Item(k).GateNum = k + 1
                 k = k + 1
@@ -420,6 +421,7 @@ Partial Public Class MainForm
             l = k(j)
             ListBox_Gates.Items.RemoveAt(l)
             ListBox_GatesToRate.Items.RemoveAt(l)
+            ListBox_FreeGatesToRate.Items.RemoveAt(l)
             ThisCheck.Gates.Remove(l)
         Next
         ' After removal the remaining gates are renumbered from 1, so labels and GateNum have no
@@ -427,6 +429,7 @@ Partial Public Class MainForm
         For i = 0 To ListBox_Gates.Items.Count - 1
             ListBox_Gates.Items.Item(i) = GateType_string(ThisCheck.Gates.Item(i).GateType) & " Gate " & i + 1
             ListBox_GatesToRate.Items.Item(i) = GateType_string(ThisCheck.Gates.Item(i).GateType) & " Gate " & i + 1
+            ListBox_FreeGatesToRate.Items.Item(i) = GateType_string(ThisCheck.Gates.Item(i).GateType) & " Gate " & i + 1
             ThisCheck.Gates.Item(i).GateNum = i + 1
         Next i
         ListBox_Gates.EndUpdate()

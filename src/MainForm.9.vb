@@ -5,7 +5,7 @@ Imports System.Math
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub ValidateGateArc(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub ValidateGateArc(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TextBox_GateArc.Validating
         If sender.text = "varies" Then Exit Sub 'run no more code but don't exit Validate
         ' Any text that Val cannot read as a number gives 0 and is rejected. The accepted range is
         ' above 0 and up to and including 180.
@@ -36,7 +36,7 @@ Partial Public Class MainForm
             e.Cancel = True
         End If
     End Sub
-    Private Sub ValidateRadiusAndTrunnionHeight(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub ValidateRadiusAndTrunnionHeight(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TextBox_Radius.Validating, TextBox_TrunnionHeight.Validating
         ' If either box shows "varies", the warning is left as it was.
         If TextBox_TrunnionHeight.Text = "varies" Then
             Exit Sub

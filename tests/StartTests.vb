@@ -1,15 +1,6 @@
 Imports System.Drawing.Printing
 
 Public Class StartTests
-    ''' <summary>Runs RGate's start-up as Sub Main does, then makes a MainForm.</summary>
-    Friend Shared Function NewMainForm() As MainForm
-        DefineGlobalStrings_and_Constants()
-        LoadAppSettings()
-        Dim f As New MainForm
-        f.Show()
-        Return f
-    End Function
-
     <Fact>
     Public Sub FileNewGivesOneRadialGateAndShowsTheTabs()
         Dim f As MainForm = NewMainForm()
@@ -22,8 +13,7 @@ Public Class StartTests
             Assert.Equal(1, ThisCheck.Gates.Count)
             Assert.Equal(type_Radial, ThisCheck.Gates(0).GateType)
         Finally
-            FileNeedsSaved = False
-            f.Dispose()
+            Done(f)
         End Try
     End Sub
 

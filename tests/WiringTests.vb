@@ -1,0 +1,140 @@
+Imports System.IO
+
+''' <summary>The parts that are wired up and the slips mended on the main paths.</summary>
+Public Class WiringTests
+    Private Shared Function ThreeGateFile(ByVal f As MainForm) As String
+        Dim path As String = System.IO.Path.GetTempFileName()
+        NewStructure()
+        CallPrivate(f, "AddGate", 2, 1)
+        ThisCheck.UpstreamSection.MaxDepth = 12
+        ThisCheck.DownstreamSection.MaxDepth = 10
+        ThisCheck.Save(path)
+        Return path
+    End Function
+
+    <Fact>
+    Public Sub GateArcAndTrunnionAreValidated()
+        Dim f As MainForm = NewStructure()
+        Try
+            f.TabControl1.SelectedIndex = 1
+            Assert.True(Refused(f.TextBox_GateArc, "200"))
+            Assert.False(Refused(f.TextBox_GateArc, "60"))
+            f.TextBox_Radius.Text = "15"
+            Assert.False(Refused(f.TextBox_TrunnionHeight, "16"))
+            Assert.True(f.WarningLabel.Visible)
+            Assert.False(Refused(f.TextBox_TrunnionHeight, "12"))
+            Assert.False(f.WarningLabel.Visible)
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CloseOnGateDetailsThenOpenAgain()
+        Dim f As MainForm = NewMainForm()
+        Dim path As String = ThreeGateFile(f)
+        Try
+            f.TabControl1.SelectedIndex = 1
+            f.TextBox_QResults.Text = "TextBox_QResults"
+            f.TextBox_GateResults.Text = "TextBox_GateResults"
+            Done(f)
+            CallPrivate(f, "MainForm_Paint", f, Nothing)
+            CallPrivate(f, "OpenFile", path)
+            Assert.Equal(3, ThisCheck.Gates.Count)
+            CallPrivate(f, "MainForm_Paint", f, Nothing)
+        Finally
+            Done(f)
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CloseForgetsTheFileAndItsGates()
+        Dim f As MainForm = NewMainForm()
+        Dim path As String = ThreeGateFile(f)
+        Try
+            CallPrivate(f, "OpenFile", path)
+            Assert.Equal(path, ThisFilename)
+            NewStructure()
+            Assert.Equal("", ThisFilename)
+            Assert.Equal(1, f.ListBox_Gates.Items.Count)
+            Assert.Equal(1, f.ListBox_GatesToRate.Items.Count)
+            Assert.Equal(1, f.ListBox_FreeGatesToRate.Items.Count)
+        Finally
+            Done(f)
+            File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GateReportCopiesWhatIsShown()
+        Dim f As MainForm = NewStructure()
+        Try
+            f.TabControl1.SelectedIndex = 2
+            f.Button_ComputeGate2011.PerformClick()
+            Dim shown As String = f.TextBox_GateResults.Text
+            Assert.Contains("2011", shown)
+            f.Button_ClipGate.PerformClick()
+            Assert.Equal(shown, f.TextBox_GateResults.Text)
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CopyMenuOnTheFreeFlowTabCopiesTheFreeFlowTable()
+        Dim f As MainForm = NewStructure()
+        Try
+            f.TabControl1.SelectedIndex = 4
+            f.RadioButton_FreeComputeFlow.Checked = True
+            f.TextBox_Freey1Min.Text = "5"
+            f.TextBox_Freey1Max.Text = "6"
+            f.ComboBox_Freey1Increment.Text = "0.5"
+            Freey1_increment = 0.5
+            f.TextBox_FreeRowMin.Text = "1"
+            f.TextBox_FreeRowMax.Text = "2"
+            f.ComboBox_FreeRowInc.Text = "0.5"
+            FreeGate_increment = 0.5
+            f.Button_FreeComputeRating.PerformClick()
+            f.MenuCopyTabs.PerformClick()
+            Assert.Equal(CStr(CallPrivate(f, "FreeRatingReport")), Clipboard.GetText())
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FreeFlowPrecisionFollowsTheRatingType()
+        Dim f As MainForm = NewStructure()
+        Try
+            FreeFlowPrecision = 0.01
+            FreeGateOpeningPrecision = 0.001
+            f.RadioButton_FreeComputeFlow.Checked = True
+            f.RadioButton_FreeComputeGate.Checked = True
+            Assert.Equal(CStr(0.001!), f.ComboBox_FreePrecision.Text)
+            f.RadioButton_FreeComputeFlow.Checked = True
+            Assert.Equal(CStr(0.01!), f.ComboBox_FreePrecision.Text)
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ChangingDisplayUnitsKeepsTheNumbers()
+        Dim f As MainForm = NewStructure()
+        Try
+            f.TabControl1.SelectedIndex = 1
+            f.CheckBox_MatchWidth_Tailwater.Checked = False
+            ThisCheck.UpstreamSection.MaxDepth = 3
+            ThisCheck.DownstreamSection.BottomWidth = 20
+            CallPrivate(f, "ShowStructureDims")
+            Dim before() As String = {f.TextBox_Q.Text, f.TextBox_UpDepth.Text, f.TextBox_b3.Text, f.TextBox_y1.Text}
+            Answered(Sub() f.Menu_UnitsConvert.PerformClick(), AddressOf FeetAndCfs)
+            Assert.Equal(3.28084!, LF)
+            Assert.Equal(before, {f.TextBox_Q.Text, f.TextBox_UpDepth.Text, f.TextBox_b3.Text, f.TextBox_y1.Text})
+        Finally
+            Metric()
+            Done(f)
+        End Try
+    End Sub
+End Class
