@@ -316,8 +316,8 @@ Public Class CheckStructureClass
                     Return (QresultPrev)
                 End If
 
-                ' determine relative convergence error
-                RelError = (QresultPrev - QFFprev) / QresultPrev
+                ' determine relative convergence error; a zero total ends the loop below
+                If QresultPrev <> 0 Then RelError = (QresultPrev - QFFprev) / QresultPrev
 
                 If RelError <> 0 Then
                     If Math.Sign(RelErrorPrev / RelError) = -1 And Math.Abs(RelError) > Math.Abs(RelErrorPrev) Then
