@@ -8,6 +8,10 @@ Friend Module TestSupport
     ''' <summary>The program's one main window, made once as Sub Main makes it.</summary>
     Friend Function NewMainForm() As MainForm
         If TheForm Is Nothing Then
+            ' The settings store lives under $HOME on Mono; the tests keep theirs apart.
+            Dim home As String = IO.Path.Combine(IO.Path.GetTempPath(), "WinGate.Tests." & Process.GetCurrentProcess().Id)
+            IO.Directory.CreateDirectory(home)
+            Environment.SetEnvironmentVariable("HOME", home)
             DefineGlobalStrings_and_Constants()
             LoadAppSettings()
             TheForm = New MainForm
@@ -43,7 +47,7 @@ Friend Module TestSupport
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each box As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If TypeOf box Is MainForm Then Continue For
+                                   If TypeOf box Is MainForm Or Not box.Visible Then Continue For
                                    If answer Is Nothing Then box.Close() Else answer(box)
                                Next
                            End Sub
@@ -71,6 +75,41 @@ Friend Module TestSupport
             .Button_OK.PerformClick()
         End With
     End Sub
+
+    Private Function AllControls(ByVal box As Form) As List(Of Control)
+        Dim all As New List(Of Control)
+        Dim pending As New Queue(Of Control)({box})
+        Do While pending.Count > 0
+            For Each c As Control In pending.Dequeue().Controls
+                all.Add(c)
+                pending.Enqueue(c)
+            Next
+        Loop
+        Return all
+    End Function
+
+    ''' <summary>Answers an input box: types the reply and presses OK.</summary>
+    Friend Function Reply(ByVal text As String) As Action(Of Form)
+        Return Sub(box)
+                   Dim all As List(Of Control) = AllControls(box)
+                   all.OfType(Of TextBox)().First().Text = text
+                   all.OfType(Of Button)().First(Function(b) b.Text.Contains("OK")).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Answers the file dialogs with these names and closes any other box.</summary>
+    Friend Function FilesChosen(ByVal openName As String, ByVal saveName As String) As Action(Of Form)
+        Return Sub(box)
+                   Dim all As List(Of Control) = AllControls(box)
+                   Dim button As Button = all.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Open" Or b.Text = "Save")
+                   If button Is Nothing Then
+                       box.Close()
+                       Return
+                   End If
+                   all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = If(button.Text = "Open", openName, saveName)
+                   button.PerformClick()
+               End Sub
+    End Function
 
     Friend Sub Metric()
         LengthUnits = cMeters
