@@ -8,10 +8,6 @@ Friend Module TestSupport
     ''' <summary>The program's one main window, made once as Sub Main makes it.</summary>
     Friend Function NewMainForm() As MainForm
         If TheForm Is Nothing Then
-            ' The settings store lives under $HOME on Mono; the tests keep theirs apart.
-            Dim home As String = IO.Path.Combine(IO.Path.GetTempPath(), "WinGate.Tests." & Process.GetCurrentProcess().Id)
-            IO.Directory.CreateDirectory(home)
-            Environment.SetEnvironmentVariable("HOME", home)
             DefineGlobalStrings_and_Constants()
             LoadAppSettings()
             TheForm = New MainForm

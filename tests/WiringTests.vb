@@ -49,6 +49,17 @@ Public Class WiringTests
     End Sub
 
     <Fact>
+    Public Sub ClosedGatesPassNoFreeFlow()
+        Dim f As MainForm = NewStructure()
+        Try
+            ThisCheck.Gates(0).GateOpening = 0
+            Assert.Equal(0, ThisCheck.FreeFlow2011)
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CloseForgetsTheFileAndItsGates()
         Dim f As MainForm = NewMainForm()
         Dim path As String = ThreeGateFile(f)
