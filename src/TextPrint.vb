@@ -46,8 +46,7 @@ Public Class TextPrint
         Dim y As Single = e.MarginBounds.Top
 
         Do While NextLine < Lines.Length And y + LineHeight <= e.MarginBounds.Bottom
-            e.Graphics.DrawString(Lines(NextLine), cFont, Brushes.Black, _
-                New RectangleF(e.MarginBounds.Left, y, e.MarginBounds.Width, LineHeight))
+            e.Graphics.DrawString(Lines(NextLine), cFont, Brushes.Black, e.MarginBounds.Left, y)
             y += LineHeight
             NextLine += 1
         Loop
