@@ -2,25 +2,6 @@ Imports System.IO
 
 ''' <summary>One test for each job of the program, through its own handlers and classes.</summary>
 Public Class JobTests
-    ''' <summary>A structure of three gates, each sized differently.</summary>
-    Private Shared Function ThreeGates() As MainForm
-        Dim f As MainForm = NewStructure()
-        CallPrivate(f, "AddGate", 2, 1)
-        For i As Integer = 0 To 2
-            With ThisCheck.Gates(i)
-                .GateWidth = 4 + i
-                .GateOpening = 0.5! + i / 10
-                .SetQ = 10 + i
-                .p1 = 0.2! * i
-                .Arc = 50 + i
-                .SealType = i
-            End With
-        Next
-        ThisCheck.UpstreamSection.MaxDepth = 12
-        ThisCheck.DownstreamSection.MaxDepth = 10
-        Return f
-    End Function
-
     <Fact>
     Public Sub SaveAndOpenGiveBackEveryValue()
         Dim f As MainForm = ThreeGates()

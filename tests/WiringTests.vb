@@ -4,10 +4,7 @@ Imports System.IO
 Public Class WiringTests
     Private Shared Function ThreeGateFile(ByVal f As MainForm) As String
         Dim path As String = System.IO.Path.GetTempFileName()
-        NewStructure()
-        CallPrivate(f, "AddGate", 2, 1)
-        ThisCheck.UpstreamSection.MaxDepth = 12
-        ThisCheck.DownstreamSection.MaxDepth = 10
+        ThreeGates()
         ThisCheck.Save(path)
         Return path
     End Function
