@@ -2,7 +2,7 @@ Imports System.IO
 
 ''' <summary>The parts that are wired up and the slips mended on the main paths.</summary>
 Public Class WiringTests
-    Private Shared Function ThreeGateFile(ByVal f As MainForm) As String
+    Private Shared Function ThreeGateFile() As String
         Dim path As String = System.IO.Path.GetTempFileName()
         ThreeGates()
         ThisCheck.Save(path)
@@ -29,7 +29,7 @@ Public Class WiringTests
     <Fact>
     Public Sub CloseOnGateDetailsThenOpenAgain()
         Dim f As MainForm = NewMainForm()
-        Dim path As String = ThreeGateFile(f)
+        Dim path As String = ThreeGateFile()
         Try
             f.TabControl1.SelectedIndex = 1
             f.TextBox_QResults.Text = "TextBox_QResults"
@@ -59,7 +59,7 @@ Public Class WiringTests
     <Fact>
     Public Sub CloseForgetsTheFileAndItsGates()
         Dim f As MainForm = NewMainForm()
-        Dim path As String = ThreeGateFile(f)
+        Dim path As String = ThreeGateFile()
         Try
             CallPrivate(f, "OpenFile", path)
             Assert.Equal(path, ThisFilename)
