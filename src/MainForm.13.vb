@@ -49,6 +49,7 @@ Partial Public Class MainForm
         MyPrintDocument.Font = New Font("Monospac821 BT", 8)
         PrintPreviewDialog1.Document = MyPrintDocument
         PrintPreviewDialog1.ShowDialog()
+        MyPrintDocument.PrintController = New System.Drawing.Printing.StandardPrintController
     End Sub
 
     Private Sub Button_ClipRating_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button_ClipRating.Click

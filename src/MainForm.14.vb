@@ -411,6 +411,7 @@ Partial Public Class MainForm
         RGate.MyPrintDocument.Text = RatingReport
         PrintPreviewDialog1.Document = RGate.MyPrintDocument
         PrintPreviewDialog1.ShowDialog()
+        RGate.MyPrintDocument.PrintController = New StandardPrintController
     End Sub
 
     Private Sub HScrollBarFree_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs _

@@ -99,7 +99,6 @@ Partial Public Class MainForm
                     .RightPierWidth = .RightPierWidth * OldLF / LF
                     Gr = .TrunnionHeight * OldLF / LF
                     .p1 = .p1 * OldLF / LF
-                    .y3 = .y3 * OldLF / LF
                     .SetQ = .SetQ * OldQF / QF
                     ' Both branches assign the same two converted values. Only the order differs,
                     ' chosen by comparing the new radius with the trunnion height before that

@@ -119,7 +119,7 @@ Public Class JobTests
     End Sub
 
     ''' <summary>Computes a submerged rating table for y1 8 to 9 and y3 5 to 6 in steps of 0.5.</summary>
-    Private Shared Sub SubmergedTable(ByVal f As MainForm, ByVal openings As Boolean, ByVal pageValue As String)
+    Friend Shared Sub SubmergedTable(ByVal f As MainForm, ByVal openings As Boolean, ByVal pageValue As String)
         f.TabControl1.SelectedIndex = 3
         f.RadioButton_ComputeGate.Checked = openings
         f.RadioButton_ComputeFlow.Checked = Not openings

@@ -129,19 +129,34 @@ Public Class WiringTests
 
     <Fact>
     Public Sub ChangingDisplayUnitsKeepsTheNumbers()
-        Dim f As MainForm = NewStructure()
+        Dim f As MainForm = ThreeGates()
         Try
+            f.ListBox_Gates.ClearSelected()
+            f.ListBox_Gates.SetSelected(1, True)
             f.TabControl1.SelectedIndex = 1
             f.CheckBox_MatchWidth_Tailwater.Checked = False
             ThisCheck.UpstreamSection.MaxDepth = 3
             ThisCheck.DownstreamSection.BottomWidth = 20
+            ThisCheck.DownstreamSection.Depth = 7
             CallPrivate(f, "ShowStructureDims")
-            Dim before() As String = {f.TextBox_Q.Text, f.TextBox_UpDepth.Text, f.TextBox_b3.Text, f.TextBox_y1.Text}
+            Dim before() As String = {f.TextBox_Q.Text, f.TextBox_UpDepth.Text, f.TextBox_b3.Text, f.TextBox_y1.Text, f.TextBox_y3.Text}
             Answered(Sub() f.Menu_UnitsConvert.PerformClick(), AddressOf FeetAndCfs)
             Assert.Equal(3.28084!, LF)
-            Assert.Equal(before, {f.TextBox_Q.Text, f.TextBox_UpDepth.Text, f.TextBox_b3.Text, f.TextBox_y1.Text})
+            Assert.Equal(before, {f.TextBox_Q.Text, f.TextBox_UpDepth.Text, f.TextBox_b3.Text, f.TextBox_y1.Text, f.TextBox_y3.Text})
         Finally
             Metric()
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PrintPreviewLeavesTheDocumentForThePrinter()
+        Dim f As MainForm = NewStructure()
+        Try
+            JobTests.SubmergedTable(f, False, "1")
+            Answered(Sub() f.Button_PrintRating.PerformClick(), Sub(preview) If MyPrintDocument.PrintController.IsPreview Then preview.Close())
+            Assert.False(MyPrintDocument.PrintController.IsPreview)
+        Finally
             Done(f)
         End Try
     End Sub
