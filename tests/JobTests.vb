@@ -151,7 +151,7 @@ Public Class JobTests
     End Sub
 
     ''' <summary>Computes a free-flow rating table for y1 5 to 6 in steps of 0.5.</summary>
-    Private Shared Sub FreeTable(ByVal f As MainForm, ByVal openings As Boolean, ByVal rowMin As String, ByVal rowMax As String)
+    Friend Shared Sub FreeTable(ByVal f As MainForm, ByVal openings As Boolean, ByVal rowMin As String, ByVal rowMax As String)
         f.TabControl1.SelectedIndex = 4
         f.RadioButton_FreeComputeGate.Checked = openings
         f.RadioButton_FreeComputeFlow.Checked = Not openings

@@ -93,17 +93,7 @@ Public Class WiringTests
     Public Sub CopyMenuOnTheFreeFlowTabCopiesTheFreeFlowTable()
         Dim f As MainForm = NewStructure()
         Try
-            f.TabControl1.SelectedIndex = 4
-            f.RadioButton_FreeComputeFlow.Checked = True
-            f.TextBox_Freey1Min.Text = "5"
-            f.TextBox_Freey1Max.Text = "6"
-            f.ComboBox_Freey1Increment.Text = "0.5"
-            Freey1_increment = 0.5
-            f.TextBox_FreeRowMin.Text = "1"
-            f.TextBox_FreeRowMax.Text = "2"
-            f.ComboBox_FreeRowInc.Text = "0.5"
-            FreeGate_increment = 0.5
-            f.Button_FreeComputeRating.PerformClick()
+            JobTests.FreeTable(f, False, "1", "2")
             f.MenuCopyTabs.PerformClick()
             Assert.Equal(CStr(CallPrivate(f, "FreeRatingReport")), Clipboard.GetText())
         Finally
