@@ -36,7 +36,7 @@ Public Class AddGateForm
 #Region "Properties"
     ReadOnly Property NumGates() As Integer
         Get
-            Return CInt(TextBox_NumGatesToAdd.Text)
+            Return CInt(Val(TextBox_NumGatesToAdd.Text))
         End Get
     End Property
 

@@ -22,12 +22,12 @@ Public Class CanvasClass
     End Property
 
     ''' <summary>
-    ''' Each access returns a new Graphics from the picture box, so every draw call paints with its
-    ''' own instance.
+    ''' The Graphics is made from the picture box on first use and kept until Dispose.
     ''' </summary>
     Private ReadOnly Property myGraph() As Graphics
         Get
-            Return cpicbox.CreateGraphics()
+            If cGraph Is Nothing Then cGraph = cpicbox.CreateGraphics()
+            Return cGraph
         End Get
     End Property
 
@@ -143,11 +143,13 @@ Public Class CanvasClass
     Public Sub DrawTextFormatted(ByVal txt As String, ByVal myFont As Drawing.Font, ByVal myColor As Color, ByVal x1 As Single, ByVal y1 As Single, ByVal sf As StringFormat)
         Dim myBrush As New SolidBrush(myColor)
         myGraph.DrawString(txt, myFont, myBrush, Me.X(x1), Me.Y(y1), sf)
+        myBrush.Dispose()
     End Sub
 
     Public Sub DrawText(ByVal txt As String, ByVal myFont As Drawing.Font, ByVal myColor As Color, ByVal x1 As Single, ByVal y1 As Single)
         Dim myBrush As New SolidBrush(myColor)
         myGraph.DrawString(txt, myFont, myBrush, Me.X(x1), Me.Y(y1))
+        myBrush.Dispose()
     End Sub
 
     Public Sub Clear()

@@ -572,7 +572,9 @@ Public Class CheckStructureClass
                 Q = -1
             End If
 
-            ' The value returned is Qresult, the next guess, not the gates' last total Q.
+            ' A gate error or the pass limit returns -1. Otherwise the value returned is Qresult, the
+            ' next guess, not the gates' last total Q.
+            If Q = -1 Then Return Q
             Return Qresult
         End Get
     End Property
@@ -1135,15 +1137,18 @@ Public Class CheckStructureClass
                                 ' CInt(True) is -1 in Visual Basic, so iRound is 1 inside this
                                 ' branch. The hatching is drawn twice, the second pass offset by
                                 ' 0.35 × dx.
-                                For j As Integer = 0 To iRound   '0 or 1
-                                    For y = 0 * .p1 - ThisCheck.BedDrop + j * dx * 0.35 To x3 + .LeftPierWidth + j * dx * 0.35 Step dx
-                                        dx1 = Math.Max(y - x3, 0)
-                                        dx2 = Math.Max(0 * .p1 - ThisCheck.BedDrop - (y - .LeftPierWidth), 0)
-                                        c1.DrawLine(bPen, x1 + dx1, Math.Min(y, x3), x2 - dx2, Math.Max(y - .LeftPierWidth, 0 * .p1 - ThisCheck.BedDrop))
-                                        ' left pier is shaded
-                                        c1.DrawLine(bPen, x2 - dx1, Math.Min(y, x3), x1 + dx2, Math.Max(y - .LeftPierWidth, 0 * .p1 - ThisCheck.BedDrop))
+                                ' A pier of zero width has no hatching.
+                                If dx > 0 Then
+                                    For j As Integer = 0 To iRound   '0 or 1
+                                        For y = 0 * .p1 - ThisCheck.BedDrop + j * dx * 0.35 To x3 + .LeftPierWidth + j * dx * 0.35 Step dx
+                                            dx1 = Math.Max(y - x3, 0)
+                                            dx2 = Math.Max(0 * .p1 - ThisCheck.BedDrop - (y - .LeftPierWidth), 0)
+                                            c1.DrawLine(bPen, x1 + dx1, Math.Min(y, x3), x2 - dx2, Math.Max(y - .LeftPierWidth, 0 * .p1 - ThisCheck.BedDrop))
+                                            ' left pier is shaded
+                                            c1.DrawLine(bPen, x2 - dx1, Math.Min(y, x3), x1 + dx2, Math.Max(y - .LeftPierWidth, 0 * .p1 - ThisCheck.BedDrop))
+                                        Next
                                     Next
-                                Next
+                                End If
 
                                 bPen.Width = 1
                             End If
@@ -1169,7 +1174,10 @@ Public Class CheckStructureClass
         End With
 
 
-        If Not (flgGates) Then Exit Sub
+        If Not (flgGates) Then
+            c1.Dispose()
+            Exit Sub
+        End If
 
         ' With no gates, the canvas is reset to a 100 × 100 frame centred on 0, so the message
         ' lands in the middle.
@@ -1184,6 +1192,7 @@ Public Class CheckStructureClass
                 .DrawTextFormatted("No gates defined yet...", New Font("Arial", 9), Color.Black, 0, 0, sfNoGates)
             End With
 
+            c1.Dispose()
             Exit Sub
         End If
 
@@ -1211,11 +1220,14 @@ Public Class CheckStructureClass
 
                     'Crosshatch left pier from ts to bed
 
-                    For y As Single = .p1 To x3 + .LeftPierWidth Step dx
-                        dx1 = Math.Max(y - x3, 0)
-                        dx2 = Math.Max(.p1 - (y - .LeftPierWidth), 0)
-                        c1.DrawLine(bPen, x1 + dx1, Math.Min(y, x3), x2 - dx2, Math.Max(y - .LeftPierWidth, .p1))
-                    Next
+                    ' A pier of zero width has no hatching.
+                    If dx > 0 Then
+                        For y As Single = .p1 To x3 + .LeftPierWidth Step dx
+                            dx1 = Math.Max(y - x3, 0)
+                            dx2 = Math.Max(.p1 - (y - .LeftPierWidth), 0)
+                            c1.DrawLine(bPen, x1 + dx1, Math.Min(y, x3), x2 - dx2, Math.Max(y - .LeftPierWidth, .p1))
+                        Next
+                    End If
                 End If
 
                 FirstGate = False
@@ -1932,10 +1944,10 @@ Public Class CheckStructureClass
     Private Sub ExportNum(ByVal n As Integer, ByVal var As Single)
         Dim S As String
 
-        ' The formatted text is cut to its first seven characters. So 123.456789 is written as
-        ' 123.456, and 12345678 as 1234567.
+        ' Text longer than seven characters is written with seven significant digits instead. So
+        ' 123.456789 is written as 123.4568, 12345678 as 1.234568E+07 and 0.0000025 as 2.5E-06.
         S = RGate.TrimmedFormat(var, "#######0.00000000")
-        S = Left(S, 7)
+        If Len(S) > 7 Then S = CStr(var)
         Print(n, S & Chr(9))
     End Sub
 
@@ -2303,6 +2315,12 @@ Public Class CheckStructureClass
             pb = pb & Chr(9)
             pv = pv & "========"
 
+            ' free-flow and WEnergy counters
+            pn = pn & "FREE" & Chr(9) & "WENERGY" & Chr(9)
+            pu = pu & "FLOW" & Chr(9) & Chr(9)
+            pb = pb & "COUNTER" & Chr(9) & "COUNTER" & Chr(9)
+            pv = pv & "================"
+
             ' repeat for additional gates
             pn = pn & "|GATE 2" & Chr(9) & "---->" & Chr(9) & "Repeated for additional gates"
             pu = pu & "|GATE" & Chr(9)
@@ -2503,9 +2521,9 @@ Public Class CheckStructureClass
 
         ' Same siphon conversion and small-value format as Save.
         If SiphonK * (RGate.LF * RGate.QF ^ (-2)) < 0.000001 And SiphonK <> 0 Then
-            s = s & "    Siphon head loss coefficient: " & vbTab & Format(SiphonK * (RGate.LF * RGate.QF ^ (-2)), "0.000e+00") & " " & lenUnits & vbCrLf
+            s = s & "    Siphon head loss coefficient: " & vbTab & Format(SiphonK * (RGate.LF * RGate.QF ^ (-2)), "0.000e+00") & " " & lenUnits & "/(" & FlowAbbrev(FlowUnits) & ")^2" & vbCrLf
         Else
-            s = s & "    Siphon head loss coefficient: " & vbTab & TrimmedFormat(SiphonK * (RGate.LF * RGate.QF ^ (-2)), "#####0.00000000") & " " & lenUnits & vbCrLf
+            s = s & "    Siphon head loss coefficient: " & vbTab & TrimmedFormat(SiphonK * (RGate.LF * RGate.QF ^ (-2)), "#####0.00000000") & " " & lenUnits & "/(" & FlowAbbrev(FlowUnits) & ")^2" & vbCrLf
         End If
         s = s & "  Piers extend through tailwater: " & vbTab & PiersExtendThruTailwater
         s = s & vbCrLf
@@ -2707,10 +2725,10 @@ Public Class CheckStructureClass
             Return False
         End If
 
-        ' Input stops at a comma as well as at a line end, so only the part of a name before its
-        ' first comma is kept. The Name property itself serves as the read buffer.
+        ' Whole lines are read, so a name keeps its commas. The Name property itself serves as the
+        ' read buffer.
         Do While Not EOF(FileNumber) And InStr(Name, "CHECK STRUCTURE NAME", CompareMethod.Text) <= 0
-            Input(FileNumber, Name)
+            Name = LineInput(FileNumber)
         Loop
 
         If EOF(FileNumber) Then
@@ -3096,14 +3114,14 @@ Public Class CheckStructureClass
                 value = LineInput(FileNumber)
 
                 ' Each line after SELECTED GATES is either ALL, which ends the list, or a 1-based
-                ' gate position.
+                ' gate position. A line that names no gate is skipped.
                 If value = "ALL" Then
                     RateAllGates = True
                     Exit Do
                 Else
                     RateAllGates = False
                     i = CInt(Val(value))
-                    RGate.ThisCheck.Gates(i - 1).IncludeInRating = True
+                    If i >= 1 And i <= RGate.ThisCheck.Gates.Count Then RGate.ThisCheck.Gates(i - 1).IncludeInRating = True
                 End If
             Loop
 

@@ -393,7 +393,7 @@ Partial Public Class MainForm
                     ' we want to draw a downstream skin to intersect the n1 pgage line
                     c6 = .xMin + 0.8 * .ScaleWidth
                 Else
-                    c6 = a4 + 0.3 * (.ScaleWidth - a4)
+                    c6 = a4 + 0.3 * (.xMin + .ScaleWidth - a4)
                 End If
                 a6a = 0.6 * a4 + 0.4 * c6
                 c9 = 0.9 * a6 + 0.1 * VenaY
@@ -600,9 +600,10 @@ Partial Public Class MainForm
         If FileNeedsSaved Then
             iMsg = MsgBox("Do you wish to save your changes to this file?", MsgBoxStyle.YesNoCancel)
             ' MsgBox returns 6 for Yes and 7 for No. On Yes the close goes ahead only if Save As
-            ' clears FileNeedsSaved.
+            ' clears FileNeedsSaved; a cancelled Save As cancels the close.
             If iMsg = 6 Then
                 MenuSaveAs_Click(sender, e)
+                gCancelFileClose = FileNeedsSaved
 
             ElseIf iMsg = 7 Then
                 FileNeedsSaved = False

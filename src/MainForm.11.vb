@@ -249,9 +249,9 @@ Partial Public Class MainForm
         Button_FreePrintRating.Enabled = False
         Button_FreeClipRating.Enabled = False
 
-        ' Only y1 and y3 edits refresh the head drop. Example: y1 5, y3 3 and bed drop 0.5 give 5
-        ' - 3 + 0.5 = 2.5. Val reads non-numeric text as 0.
-        If sender.name = "TextBox_y1" Or sender.name = "TextBox_y3" Then
+        ' Only y1, y3 and bed drop edits refresh the head drop. Example: y1 5, y3 3 and bed drop
+        ' 0.5 give 5 - 3 + 0.5 = 2.5. Val reads non-numeric text as 0.
+        If sender.name = "TextBox_y1" Or sender.name = "TextBox_y3" Or sender.name = "TextBox_BedDrop" Then
             LabelDrop.Text = "Upstream-to-downstream head drop = " & _
                                 TrimmedFormat(Val(TextBox_y1.Text) - Val(TextBox_y3.Text) + Val(TextBox_BedDrop.Text), "#####0.000000") & " " & UnitsLabelMaster.Text
         End If

@@ -465,6 +465,7 @@ Partial Public Class MainForm
                     RightPierWidth = .RightPierWidth
                     'Set match flags true for first loop
                     '=================================
+                    TypeMatch = True
                     p1Match = True
                     ArcMatch = True
                     SealTypeMatch = True
@@ -496,7 +497,7 @@ Partial Public Class MainForm
         Next
 
         'if all flags are true then return true else return false
-        Return p1Match And ArcMatch And _
+        Return TypeMatch And p1Match And ArcMatch And _
             SealTypeMatch And RadiusMatch And _
             TrunnionHeightMatch And GateWidthMatch And _
             LeftPierWidthMatch

@@ -361,7 +361,10 @@ Partial Public Class MainForm
         FileOpen(filenum, ReadNameStr, OpenMode.Input)
 
         Do
-            If EOF(filenum) Then Exit Sub
+            If EOF(filenum) Then
+                FileClose(filenum)
+                Exit Sub
+            End If
             AngOrHt = LineInput(filenum)
         Loop Until Mid(AngOrHt, 1, 35) = "==================================="
 
@@ -423,9 +426,9 @@ Partial Public Class MainForm
             Exit Sub
         End If
 
-        ' Asks again until a positive height is given. An empty reply, which is also what Cancel
-        ' returns, ends the loop with GateHeight still 0. The angle is then skipped and both boxes
-        ' are set to 0.00.
+        ' Asks again until a positive height is given; Val reads a non-numeric reply as 0. An empty
+        ' reply, which is also what Cancel returns, ends the loop with GateHeight still 0. The
+        ' angle is then skipped and both boxes are set to 0.00.
         Do
             InputDataStr = "To compute gate leaf arc knowing the height of the gate, verify the following: " & vbLf & _
             vbLf & "gate radius  = " & TextBox_Radius.Text & " " & LengthUnitstr(LengthUnits) & _
@@ -433,15 +436,16 @@ Partial Public Class MainForm
             vbLf & vbLf & "Please enter the gate height when fully lowered:"
             msg1 = InputBox(InputDataStr, "Compute Gate Leaf Arc", TextBox_GateHeight.Text)
             If msg1 <> "" Then
-                GateHeight = CSng(msg1)
+                GateHeight = Val(msg1)
                 If GateHeight > 0 Then FoundSolution = True
             Else
                 FoundSolution = True
             End If
         Loop Until FoundSolution
 
-        ' A height at or above the diameter 2r is rejected before Asin is reached.
-        If GateHeight >= 2 * r Then
+        ' A height at or above the diameter 2r, or above the top of the radius swung from the
+        ' trunnion, is rejected before Asin is reached.
+        If GateHeight >= 2 * r Or GateHeight > Side1LeverHt + r Then
             MsgBox("The specified gate height is too high (not physically possible).")
             Exit Sub
         End If

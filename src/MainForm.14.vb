@@ -168,7 +168,7 @@ Partial Public Class MainForm
         FreeProgressBar.Value = 0
         ' The progress bar sits over the compute button while the table is computed.
         FreeProgressBar.Location = Button_FreeComputeRating.Location
-        FreeProgressBar.Size = Button_ComputeRating.Size
+        FreeProgressBar.Size = Button_FreeComputeRating.Size
         FreeProgressBar.Visible = True
         ComputeFreeRatingTable()
         FreeProgressBar.Visible = False

@@ -10,6 +10,7 @@ Partial Public Class MainForm
         ' Shown modally, so the main window waits until the About form closes.
         Dim f As New SplashForm
         f.ShowDialog()
+        f.Dispose()
     End Sub
     Private Sub ButtonEnd_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         ' This has no Handles clause and only forwards to the Exit menu logic.
@@ -64,6 +65,7 @@ Partial Public Class MainForm
             QF = FlowUnitFactor(FlowUnits)
             VF = VelUnitFactor(VelUnits)
         End If
+        AskUnits.Dispose()
         ' The display is refreshed whether the dialog was accepted or cancelled.
         ShowStructureDims()
         ShowGateDims()
@@ -116,6 +118,7 @@ Partial Public Class MainForm
             With ThisCheck
                 .BedDrop = .BedDrop * OldLF / LF
                 .L3 = .L3 * OldLF / LF
+                .SiphonK = .SiphonK * (OldLF / LF) * (QF / OldQF) ^ 2
                 .UpstreamSection.BottomWidth = .UpstreamSection.BottomWidth * OldLF / LF
                 .UpstreamSection.MaxDepth = .UpstreamSection.MaxDepth * OldLF / LF
                 .UpstreamSection.Depth = .UpstreamSection.Depth * OldLF / LF

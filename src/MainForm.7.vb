@@ -158,7 +158,7 @@ Partial Public Class MainForm
                 TextBox_BedDrop.Text = rgate.TrimmedFormat(ThisCheck.BedDrop * LF, "###0.000")
                 TextBox_L3.Text = rgate.TrimmedFormat(CurrGate.L3 * LF, "###0.000")
                 TextBox_Temperature.Text = rgate.TrimmedFormat(DisplayTemperature(ThisCheck.WaterTemperature), "###0.00")
-                TextBox_SiphonK.Text = rgate.TrimmedFormat(ThisCheck.SiphonK * (LF * QF ^ -2), "###0.00000000")
+                If ThisCheck.SiphonK * (LF * QF ^ -2) >= 0.000001 Or ThisCheck.SiphonK = 0 Then TextBox_SiphonK.Text = rgate.TrimmedFormat(ThisCheck.SiphonK * (LF * QF ^ -2), "###0.00000000")
                 w = CurrGate.GateOpening
                 Q = CurrGate.SetQ
                 p1 = CurrGate.p1
@@ -213,7 +213,7 @@ Partial Public Class MainForm
         If YesWootForp1 Then TextBox_p1.Text = p1 * LF
         If YesWootForKentrance Then TextBox_Kentrance.Text = g
         If YesWootForArc Then TextBox_GateArc.Text = Arc
-        If YesWootForheight Then TextBox_GateHeight.Text = GateHeight
+        If YesWootForheight Then TextBox_GateHeight.Text = rgate.TrimmedFormat(GateHeight * LF, "####0.0##")
         If YesWootForType Then ComboBox_GateType.SelectedIndex = GateType
         If YesWootForSeal Then ComboBox_GateSeal.SelectedIndex = SealType
         If YesWootForRadius Then TextBox_Radius.Text = Radius * LF
@@ -433,7 +433,7 @@ Partial Public Class MainForm
             ThisCheck.Gates.Item(i).GateNum = i + 1
         Next i
         ListBox_Gates.EndUpdate()
-        ListBox_Gates.SelectedIndex = 0
+        If ListBox_Gates.Items.Count > 0 Then ListBox_Gates.SelectedIndex = 0
         SuppressDrawing = False
         ThisCheck.DrawCheck(PictureBox_Check, True, True, True)
     End Sub

@@ -45,7 +45,7 @@ Partial Public Class MainForm
                 If Val(sender.Text) < 0.0 Then
                     MsgBox("Negative value is not allowed.")
                     sender.Select(0, sender.Text.Length)
-                ElseIf Val(sender.Text) < -Val(TextBox_BedDrop.Text) Then
+                ElseIf sender.name = "TextBox_p1" And Val(sender.Text) < -Val(TextBox_BedDrop.Text) Then
                     MsgBox("Sill must be above downstream channel invert.")
                     sender.Select(0, sender.Text.Length)
                 End If

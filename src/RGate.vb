@@ -326,8 +326,8 @@ NoSettings:
         FlowUnitstr(5) = "acre-feet/hr"
         FlowUnitstr(6) = "U.S. gallons per minute"
         FlowUnitstr(7) = "million U.S. gallons per day"
-        FlowUnitstr(8) = "AZ miner's inches (50/cfs)"
-        FlowUnitstr(9) = "ID miner's inches (40/cfs)"
+        FlowUnitstr(8) = "AZ miner's inches (40/cfs)"
+        FlowUnitstr(9) = "ID miner's inches (50/cfs)"
         FlowUnitstr(cMIColo) = "CO miner's inches (38.4/cfs)"
 
         FlowAbbrev(0) = "m^3/s"

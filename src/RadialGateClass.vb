@@ -379,7 +379,7 @@ Public Class RadialGateClass
                 TopElev = CType(cTrunnionHeight - Math.Cos((GateLipAngle_Theta + cArc) * Math.PI / 180.0#) * cRadius, _
                             Single)
             Else
-                TopElev = MyCheck.UpstreamSection.BottomWidth
+                TopElev = MyCheck.UpstreamSection.MaxDepth
             End If
         End Get
     End Property
@@ -1002,12 +1002,13 @@ Public Class RadialGateClass
                 End If
 
                 ErrBest = Math.Min(Math.Abs(ErrBest), Math.Abs(Err))
-                ' Convergence is on the relative change of the opening, below 1e-5.
+                ' Convergence is on the relative change of the opening, below 1e-5, and the search
+                ' stops after 50 passes.
                 Err = (Q1 - GateOpening) / Q1
                 If Math.Abs(Err) < Math.Abs(ErrBest) Then
                     kk = kk - 1
                 End If
-            Loop Until Math.Abs(Err) < 0.00001!
+            Loop Until Math.Abs(Err) < 0.00001! Or k_conv > 50
             WEnergy = Q1
         End Get
     End Property
@@ -1151,7 +1152,8 @@ Public Class RadialGateClass
             ye = yj
             Q = QFF
             ' Search interval for the submergence depth: just above the free jet depth to just
-            ' below the upstream depth.
+            ' below the upstream depth. Each trial depth is set as the tailwater above p3, and the
+            ' tailwater is put back before the property returns.
             s_Sub_lim1 = CType(MyCheck.UpstreamSection.Depth - 0.001, Single)
             s_Sub_Lim_L = CType(yj + 0.001, Single)
             s_Sub_Lim = s_Sub_Lim_L
@@ -1159,24 +1161,29 @@ Public Class RadialGateClass
             FreeMom = InputMomentum2011
 
             ' When the free jet already carries more momentum than the exit side, no search runs
-            ' and the lower bound yj + 0.001 is returned.
+            ' and the bisection below starts from the whole interval.
             If FreeMom < ExitMomentum2011 Then
                 Large_it = False
                 'Five bracket points before beginning bisection
                 s_pt1 = s_Sub_Lim_L
                 s_Sub_Lim = s_pt1
+                y3 = s_Sub_Lim + p3
                 m1 = FreeMom - ExitMomentum2011
                 s_pt2 = CType(0.25 * s_Sub_lim1 + 0.75 * s_Sub_Lim_L, Single)
                 s_Sub_Lim = s_pt2
+                y3 = s_Sub_Lim + p3
                 m2 = FreeMom - ExitMomentum2011
                 s_pt3 = CType(0.5 * s_Sub_lim1 + 0.5 * s_Sub_Lim_L, Single)
                 s_Sub_Lim = s_pt3
+                y3 = s_Sub_Lim + p3
                 m3 = FreeMom - ExitMomentum2011
                 s_pt4 = CType(0.75 * s_Sub_lim1 + 0.25 * s_Sub_Lim_L, Single)
                 s_Sub_Lim = s_pt4
+                y3 = s_Sub_Lim + p3
                 m4 = FreeMom - ExitMomentum2011
                 s_pt5 = s_Sub_lim1
                 s_Sub_Lim = s_pt5
+                y3 = s_Sub_Lim + p3
                 m5 = FreeMom - ExitMomentum2011
 
                 Do
@@ -1186,22 +1193,26 @@ Public Class RadialGateClass
                         m5 = m3
                         s_pt4 = (s_pt2 + s_pt3) / 2.0!
                         s_Sub_Lim = s_pt4
+                        y3 = s_Sub_Lim + p3
                         m4 = FreeMom - ExitMomentum2011
                         s_pt3 = s_pt2
                         m3 = m2
                         s_pt2 = (s_pt1 + s_pt2) / 2.0!
                         s_Sub_Lim = s_pt2
+                        y3 = s_Sub_Lim + p3
                         m2 = FreeMom - ExitMomentum2011
                     ElseIf m3 < m4 Then
                         s_pt1 = s_pt3
                         m1 = m3
                         s_pt2 = (s_pt3 + s_pt4) / 2.0!
                         s_Sub_Lim = s_pt2
+                        y3 = s_Sub_Lim + p3
                         m2 = FreeMom - ExitMomentum2011
                         s_pt3 = s_pt4
                         m3 = m4
                         s_pt4 = (s_pt4 + s_pt5) / 2.0!
                         s_Sub_Lim = s_pt4
+                        y3 = s_Sub_Lim + p3
                         m4 = FreeMom - ExitMomentum2011
                     Else
                         s_pt1 = s_pt2
@@ -1210,9 +1221,11 @@ Public Class RadialGateClass
                         m5 = m4
                         s_pt2 = (s_pt2 + s_pt3) / 2.0!
                         s_Sub_Lim = s_pt2
+                        y3 = s_Sub_Lim + p3
                         m2 = FreeMom - ExitMomentum2011
                         s_pt4 = (s_pt3 + s_pt4) / 2.0!
                         s_Sub_Lim = s_pt4
+                        y3 = s_Sub_Lim + p3
                         m4 = FreeMom - ExitMomentum2011
                     End If
 
@@ -1225,6 +1238,7 @@ Public Class RadialGateClass
                     If it > 50.0! Then FloodFlag = True
                 Loop Until Math.Abs(m3 - (m2 + m4) / 2.0!) < 0.0000001! Or FloodFlag Or Large_it
                 s_Sub_Lim = s_pt3
+                y3 = Junk
             End If
 
             If Large_it Then
@@ -1233,6 +1247,7 @@ Public Class RadialGateClass
                 Do
                     it = it + 1
                     l_Lim = s_Sub_Lim
+                    y3 = s_Sub_Lim + p3
                     beta2 = MomentumDistribution
                     If InputMomentum2011 > ExitMomentum2011 Then
                         s_Sub_Lim_L = s_Sub_Lim
@@ -1243,6 +1258,7 @@ Public Class RadialGateClass
                     End If
                     If it > 50.0! Then FloodFlag = True
                 Loop Until Math.Abs(l_Lim - s_Sub_Lim) / s_Sub_Lim < 0.0000001! Or FloodFlag
+                y3 = Junk
                 If FloodFlag Then
                     Q = -1.0!
                     Exit Property
@@ -1840,7 +1856,7 @@ Public Class RadialGateClass
             Dim PD As Single
             PD = CType(PD + GateWidth * 9.806! * (ADepth ^ 2 - (ADepth - p3) ^ 2) / 2.0!, _
                             Single)
-            WallForce = Px + PZ + Pw
+            WallForce = Px + PZ + PD
         End Get
     End Property
 

@@ -7,9 +7,14 @@ Public Class JobTests
         Dim f As MainForm = ThreeGates()
         Dim path As String = IO.Path.GetTempFileName()
         Try
+            RateAllGates = False
+            ThisCheck.Gates(1).IncludeInRating = True
             Assert.True(ThisCheck.Save(path))
+            File.AppendAllText(path, vbCrLf)
             Dim back As New CheckStructureClass
             Assert.True(back.Load(path))
+            Assert.True(ThisCheck.Gates(1).IncludeInRating)
+            Assert.False(RateAllGates)
             Assert.Equal(3, back.Gates.Count)
             For i As Integer = 0 To 2
                 Assert.Equal(ThisCheck.Gates(i).GateWidth, back.Gates(i).GateWidth, 4)
@@ -27,15 +32,17 @@ Public Class JobTests
             Answered(Sub() loaded = New CheckStructureClass().Load(path))
             Assert.False(loaded)
         Finally
+            RateAllGates = True
             Done(f)
             File.Delete(path)
         End Try
     End Sub
 
-    Private Shared Sub AddGates(ByVal f As MainForm, ByVal where As String, ByVal first As Boolean)
+    Private Shared Sub AddGates(ByVal f As MainForm, ByVal where As String, ByVal first As Boolean, Optional ByVal count As String = "1")
         Answered(Sub() f.Button_AddGate.PerformClick(),
                  Sub(d)
                      With CType(d, AddGateForm)
+                         .TextBox_NumGatesToAdd.Text = count
                          .ComboBox_BeforeAfter.SelectedItem = where
                          .RadioButton_First.Checked = first
                          .RadioButton_Last.Checked = Not first
@@ -52,8 +59,13 @@ Public Class JobTests
             Dim original As RadialGateClass = ThisCheck.Gates(0)
             AddGates(f, "Before", True)
             AddGates(f, "After", False)
+            AddGates(f, "After", False, "")
             Assert.Equal(3, ThisCheck.Gates.Count)
             Assert.Same(original, ThisCheck.Gates(1))
+            Assert.True(f.GatesMatchFlag())
+            ThisCheck.Gates(2).GateType = 1
+            Assert.False(f.GatesMatchFlag())
+            ThisCheck.Gates(2).GateType = 0
             For Each list As ListBox In {f.ListBox_Gates, f.ListBox_GatesToRate, f.ListBox_FreeGatesToRate}
                 Assert.Equal({"Radial Gate 1", "Radial Gate 2", "Radial Gate 3"}, list.Items.Cast(Of String)())
             Next
@@ -68,6 +80,10 @@ Public Class JobTests
             For Each list As ListBox In {f.ListBox_Gates, f.ListBox_GatesToRate, f.ListBox_FreeGatesToRate}
                 Assert.Equal({"Radial Gate 1", "Radial Gate 2"}, list.Items.Cast(Of String)())
             Next
+
+            f.ListBox_Gates.SetSelected(1, True)
+            f.Button_DeleteGates.PerformClick()
+            Assert.Equal(0, ThisCheck.Gates.Count)
         Finally
             Done(f)
         End Try
@@ -80,7 +96,21 @@ Public Class JobTests
             f.TabControl1.SelectedIndex = 1
             f.TextBox_Radius.Text = "15"
             f.TextBox_TrunnionHeight.Text = "12"
-            Answered(Sub() f.ButtonComputeArc.PerformClick(), Reply("14"))
+            Dim replies As New Queue(Of String)({"a", "14"})
+            Answered(Sub() f.ButtonComputeArc.PerformClick(), Sub(box) If replies.Count > 0 Then Reply(replies.Dequeue())(box))
+            Assert.Equal("60.79", f.TextBox_GateArc.Text)
+
+            Dim refused As Boolean = False
+            Answered(Sub() f.ButtonComputeArc.PerformClick(),
+                     Sub(box)
+                         If AllControls(box).OfType(Of TextBox).Any() Then
+                             Reply("28")(box)
+                         Else
+                             refused = True
+                             box.Close()
+                         End If
+                     End Sub)
+            Assert.True(refused)
             Assert.Equal("60.79", f.TextBox_GateArc.Text)
         Finally
             Done(f)
@@ -98,6 +128,10 @@ Public Class JobTests
                 Assert.Contains("Gate " & i & vbTab, shown)
             Next
             Assert.EndsWith(TrimmedFormat(ThisCheck.SubmergedFlow2011 * QF, "0.000") & " m^3/s", shown)
+
+            ' The step below a gate pushes back on the water passing it.
+            ThisCheck.PiersExtendThruTailwater = True
+            Assert.True(CSng(CallPrivate(ThisCheck.Gates(1), "get_WallForce")) > 0)
         Finally
             Done(f)
         End Try
@@ -113,6 +147,10 @@ Public Class JobTests
             Assert.Contains(TrimmedFormat(gate.ComputedGateOpening, "0.00000") & " m", f.TextBox_GateResults.Text)
             gate.GateOpening = gate.ComputedGateOpening
             Assert.Equal(1, ThisCheck.SubmergedFlow2011 / gate.SetQ, 3)
+
+            ' A discharge beyond what the head can pass ends the search.
+            gate.SetQ = 1000
+            Assert.True(Task.Run(Function() ThisCheck.ComputeGatesSubmerged2011).Wait(10000))
         Finally
             Done(f)
         End Try
@@ -145,6 +183,11 @@ Public Class JobTests
             SubmergedTable(f, True, "100")
             ThisCheck.Gates(0).GateOpening = f.RatingTableData(1, 1)
             Assert.Equal(1, ThisCheck.SubmergedFlow / 100, 2)
+
+            ' At the submergence limit the exit momentum balances the free jet's.
+            Dim gate As RadialGateClass = ThisCheck.Gates(0)
+            ThisCheck.DownstreamSection.Depth = gate.SubmergenceLimit + gate.p3
+            Assert.Equal(1, gate.ExitMomentum2011 / CSng(CallPrivate(gate, "get_InputMomentum2011")), 3)
         Finally
             Done(f)
         End Try
@@ -218,6 +261,14 @@ Public Class JobTests
             Assert.Equal(15 * 3.28084, Val(f.TextBox_GateWidth.Text), 2)
             Assert.Equal(150 * 35.314667, Val(f.TextBox_Q.Text), 1)
             Assert.Equal("ft", f.UnitsLabelMaster.Text)
+            For Each i As Integer In {cMI40, cMI50, cMIColo}
+                Assert.Contains("(" & Math.Round(FlowUnitFactor(i) / FlowUnitFactor(cCFS), 1) & "/cfs)", FlowUnitstr(i))
+            Next
+            Dim height As String = f.TextBox_GateHeight.Text
+            CallPrivate(f, "AddGate", 1, 1)
+            f.ListBox_Gates.SetSelected(0, True)
+            f.ListBox_Gates.SetSelected(1, True)
+            Assert.Equal(height, f.TextBox_GateHeight.Text)
 
             SaveAppSettings(True)
             Metric()
@@ -246,14 +297,18 @@ Public Class JobTests
                 flows.Add(ThisCheck.SubmergedFlow2011)
                 Assert.True(ThisCheck.ExportInBatchFormat(bgt))
             Next
+            ThisCheck.SiphonK = 0.0000025
+            Assert.True(ThisCheck.ExportInBatchFormat(bgt))
             Answered(Sub() f.MenuItem_ProcessBatch.PerformClick(), FilesChosen(bgt, results))
 
             Dim text As String = File.ReadAllText(results)
             Assert.True(flows(1) < flows(0))
             For Each q As Single In flows
-                Assert.Contains(vbTab & Left(TrimmedFormat(q, "#######0.00000000"), 7) & vbTab, text)
+                Assert.Contains(vbTab & CStr(q) & vbTab, text)
             Next
+            Assert.Contains(vbTab & CStr(0.0000025!) & vbTab, text)
         Finally
+            ThisCheck.SiphonK = 0
             Done(f)
             File.Delete(bgt)
             File.Delete(results)

@@ -91,7 +91,7 @@ Friend Module TestSupport
         End With
     End Sub
 
-    Private Function AllControls(ByVal box As Form) As List(Of Control)
+    Friend Function AllControls(ByVal box As Form) As List(Of Control)
         Dim all As New List(Of Control)
         Dim pending As New Queue(Of Control)({box})
         Do While pending.Count > 0

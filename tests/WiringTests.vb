@@ -27,6 +27,24 @@ Public Class WiringTests
     End Sub
 
     <Fact>
+    Public Sub GatesWithoutPiersAreDrawn()
+        Dim f As MainForm = ThreeGates()
+        Try
+            f.TabControl1.SelectedIndex = 1
+            ThisCheck.PiersExtendThruTailwater = True
+            For Each gate As RadialGateClass In ThisCheck.Gates
+                gate.LeftPierWidth = 0
+                gate.RightPierWidth = 0
+            Next
+            RedrawStructureNeeded = True
+            Assert.True(Task.Run(Sub() ThisCheck.DrawCheck(f.PictureBox_Check, True, True, True)).Wait(10000))
+            Assert.False(RedrawStructureNeeded)
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CloseOnGateDetailsThenOpenAgain()
         Dim f As MainForm = NewMainForm()
         Dim path As String = ThreeGateFile()
@@ -60,9 +78,24 @@ Public Class WiringTests
     Public Sub CloseForgetsTheFileAndItsGates()
         Dim f As MainForm = NewMainForm()
         Dim path As String = ThreeGateFile()
+        Dim other As String = ThreeGateFile()
         Try
             CallPrivate(f, "OpenFile", path)
             Assert.Equal(path, ThisFilename)
+            FileNeedsSaved = True
+            Answered(Sub() f.MenuOpen.PerformClick(),
+                     Sub(box)
+                         Dim buttons As List(Of Button) = AllControls(box).OfType(Of Button)().ToList()
+                         If buttons.Any(Function(b) b.Text = "Save") Then
+                             box.Close()
+                         ElseIf buttons.Any(Function(b) b.Text = "Yes") Then
+                             buttons.First(Function(b) b.Text = "Yes").PerformClick()
+                         Else
+                             FilesChosen(other, "")(box)
+                         End If
+                     End Sub)
+            Assert.Equal(path, ThisFilename)
+            Assert.True(FileNeedsSaved)
             NewStructure()
             Assert.Equal("", ThisFilename)
             Assert.Equal(1, f.ListBox_Gates.Items.Count)
@@ -71,6 +104,7 @@ Public Class WiringTests
         Finally
             Done(f)
             File.Delete(path)
+            File.Delete(other)
         End Try
     End Sub
 
@@ -128,12 +162,15 @@ Public Class WiringTests
             ThisCheck.UpstreamSection.MaxDepth = 3
             ThisCheck.DownstreamSection.BottomWidth = 20
             ThisCheck.DownstreamSection.Depth = 7
+            ThisCheck.SiphonK = 0.002
             CallPrivate(f, "ShowStructureDims")
-            Dim before() As String = {f.TextBox_Q.Text, f.TextBox_UpDepth.Text, f.TextBox_b3.Text, f.TextBox_y1.Text, f.TextBox_y3.Text}
+            CallPrivate(f, "ShowGateDims")
+            Dim before() As String = {f.TextBox_Q.Text, f.TextBox_UpDepth.Text, f.TextBox_b3.Text, f.TextBox_y1.Text, f.TextBox_y3.Text, f.TextBox_SiphonK.Text}
             Answered(Sub() f.Menu_UnitsConvert.PerformClick(), AddressOf FeetAndCfs)
             Assert.Equal(3.28084!, LF)
-            Assert.Equal(before, {f.TextBox_Q.Text, f.TextBox_UpDepth.Text, f.TextBox_b3.Text, f.TextBox_y1.Text, f.TextBox_y3.Text})
+            Assert.Equal(before, {f.TextBox_Q.Text, f.TextBox_UpDepth.Text, f.TextBox_b3.Text, f.TextBox_y1.Text, f.TextBox_y3.Text, f.TextBox_SiphonK.Text})
         Finally
+            ThisCheck.SiphonK = 0
             Metric()
             Done(f)
         End Try
