@@ -2,13 +2,9 @@ Option Strict Off
 Option Explicit On
 
 Imports WinGate.RGate
-Imports WinGate.CalcEngine
 Imports System.Math
-Imports Microsoft.VisualBasic.Compatibility
 Imports Microsoft.Win32
 Imports Vb = Microsoft.VisualBasic
-Imports WGVbFns = WinGate.VbFunctions
-Imports ExpFns = WinGate.ExportFunctions
 Imports System.Drawing.Printing
 
 Partial Public Class MainForm

@@ -3,12 +3,6 @@ Imports System.Drawing.Printing
 
 
 Imports VB = Microsoft.VisualBasic
-Imports RGate.Constants
-Imports RGate.Gate.GageZ
-Imports RGate.Gate.GateGroup.GateOpeningMethod
-Imports RGate.Gate.ControlMethod
-Imports RGate.Gate.PierDesign
-Imports RGate.Gate.SillDesign
 
 
 Partial Public Class MainForm
