@@ -333,11 +333,11 @@ Partial Public Class MainForm
         sender.checked = SaveSettingsOnExit
     End Sub
 
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
+    Private Sub MenuSaveDefaults_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuSaveDefaults.Click
         SaveAppSettings(True)
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+    Private Sub MenuUserName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuUserName.Click
         MsgBox("feature under development")
     End Sub
 

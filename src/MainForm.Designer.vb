@@ -18,8 +18,8 @@ Partial Public Class MainForm
     Friend WithEvents MenuFile10 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuRecentSeparator As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuUserName As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuSaveDefaults As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem9 As System.Windows.Forms.MenuItem
     Public WithEvents MenuSaveSettingsOnExit As System.Windows.Forms.MenuItem
     Friend WithEvents TextBox_y1Max As System.Windows.Forms.TextBox
@@ -42,7 +42,7 @@ Partial Public Class MainForm
     Friend WithEvents UnitsLabel13 As System.Windows.Forms.Label
     Friend WithEvents UnitsLabel14 As System.Windows.Forms.Label
     Friend WithEvents PictureBox_Check As System.Windows.Forms.PictureBox
-    Friend WithEvents MenuItem14 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuPrintSetup As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem15 As System.Windows.Forms.MenuItem
     Friend WithEvents Button_PrintRating As System.Windows.Forms.Button
     Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog

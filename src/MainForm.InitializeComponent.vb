@@ -235,7 +235,7 @@ Partial Public Class MainForm
         Me.MenuItem15 = New System.Windows.Forms.MenuItem
         Me.MenuItem_ProcessBatch = New System.Windows.Forms.MenuItem
         Me.MenuItem17 = New System.Windows.Forms.MenuItem
-        Me.MenuItem14 = New System.Windows.Forms.MenuItem
+        Me.MenuPrintSetup = New System.Windows.Forms.MenuItem
         Me.MenuRecentSeparator = New System.Windows.Forms.MenuItem
         Me.MenuFile1 = New System.Windows.Forms.MenuItem
         Me.MenuFile2 = New System.Windows.Forms.MenuItem
@@ -253,11 +253,11 @@ Partial Public Class MainForm
         Me.Menu_Options_Units = New System.Windows.Forms.MenuItem
         Me.Menu_UnitsConvert = New System.Windows.Forms.MenuItem
         Me.MenuItem2 = New System.Windows.Forms.MenuItem
-        Me.MenuItem3 = New System.Windows.Forms.MenuItem
+        Me.MenuUserName = New System.Windows.Forms.MenuItem
         Me.MenuItem18 = New System.Windows.Forms.MenuItem
         Me.MenuExportTabs = New System.Windows.Forms.MenuItem
         Me.MenuItem9 = New System.Windows.Forms.MenuItem
-        Me.MenuItem4 = New System.Windows.Forms.MenuItem
+        Me.MenuSaveDefaults = New System.Windows.Forms.MenuItem
         Me.MenuSaveSettingsOnExit = New System.Windows.Forms.MenuItem
         Me.MenuItem5 = New System.Windows.Forms.MenuItem
         Me.MenuAbout = New System.Windows.Forms.MenuItem
@@ -2599,7 +2599,7 @@ Partial Public Class MainForm
         'MenuItem1
         '
         Me.MenuItem1.Index = 0
-        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuNew, Me.MenuOpen, Me.MenuClose, Me.MenuItem10, Me.MenuSave, Me.MenuSaveAs, Me.MenuItem_BatchExport, Me.MenuItem15, Me.MenuItem_ProcessBatch, Me.MenuItem17, Me.MenuItem14, Me.MenuRecentSeparator, Me.MenuFile1, Me.MenuFile2, Me.MenuFile3, Me.MenuFile4, Me.MenuFile5, Me.MenuFile6, Me.MenuFile7, Me.MenuFile8, Me.MenuFile9, Me.MenuFile10, Me.MenuItem8, Me.MenuExit})
+        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuNew, Me.MenuOpen, Me.MenuClose, Me.MenuItem10, Me.MenuSave, Me.MenuSaveAs, Me.MenuItem_BatchExport, Me.MenuItem15, Me.MenuItem_ProcessBatch, Me.MenuItem17, Me.MenuPrintSetup, Me.MenuRecentSeparator, Me.MenuFile1, Me.MenuFile2, Me.MenuFile3, Me.MenuFile4, Me.MenuFile5, Me.MenuFile6, Me.MenuFile7, Me.MenuFile8, Me.MenuFile9, Me.MenuFile10, Me.MenuItem8, Me.MenuExit})
         Me.MenuItem1.Text = "&File"
         '
         'MenuNew
@@ -2656,10 +2656,10 @@ Partial Public Class MainForm
         Me.MenuItem17.Index = 9
         Me.MenuItem17.Text = "-"
         '
-        'MenuItem14
+        'MenuPrintSetup
         '
-        Me.MenuItem14.Index = 10
-        Me.MenuItem14.Text = "Print Set&up..."
+        Me.MenuPrintSetup.Index = 10
+        Me.MenuPrintSetup.Text = "Print Set&up..."
         '
         'MenuRecentSeparator
         '
@@ -2729,7 +2729,7 @@ Partial Public Class MainForm
         'MenuItem6
         '
         Me.MenuItem6.Index = 1
-        Me.MenuItem6.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.Menu_Options_Units, Me.Menu_UnitsConvert, Me.MenuItem2, Me.MenuItem3, Me.MenuItem18, Me.MenuExportTabs, Me.MenuItem9, Me.MenuItem4, Me.MenuSaveSettingsOnExit})
+        Me.MenuItem6.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.Menu_Options_Units, Me.Menu_UnitsConvert, Me.MenuItem2, Me.MenuUserName, Me.MenuItem18, Me.MenuExportTabs, Me.MenuItem9, Me.MenuSaveDefaults, Me.MenuSaveSettingsOnExit})
         Me.MenuItem6.Text = "&Options"
         '
         'Menu_Options_Units
@@ -2747,10 +2747,10 @@ Partial Public Class MainForm
         Me.MenuItem2.Index = 2
         Me.MenuItem2.Text = "-"
         '
-        'MenuItem3
+        'MenuUserName
         '
-        Me.MenuItem3.Index = 3
-        Me.MenuItem3.Text = "User &Name"
+        Me.MenuUserName.Index = 3
+        Me.MenuUserName.Text = "User &Name"
         '
         'MenuItem18
         '
@@ -2767,10 +2767,10 @@ Partial Public Class MainForm
         Me.MenuItem9.Index = 6
         Me.MenuItem9.Text = "-"
         '
-        'MenuItem4
+        'MenuSaveDefaults
         '
-        Me.MenuItem4.Index = 7
-        Me.MenuItem4.Text = "Save Current Settings as &Defaults"
+        Me.MenuSaveDefaults.Index = 7
+        Me.MenuSaveDefaults.Text = "Save Current Settings as &Defaults"
         '
         'MenuSaveSettingsOnExit
         '

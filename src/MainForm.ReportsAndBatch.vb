@@ -286,7 +286,7 @@ Partial Public Class MainForm
 
     End Function
 
-    Private Sub MenuItem14_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuItem14.Click
+    Private Sub MenuPrintSetup_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuPrintSetup.Click
         PageSetupDialog1.Document = MyPrintDocument
         PageSetupDialog1.ShowDialog()
     End Sub
@@ -317,7 +317,7 @@ Partial Public Class MainForm
         SaveFileDialog1.OverwritePrompt = True
     End Sub
 
-    Private Sub MenuItem_ProcessBatch_Click_1(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuItem_ProcessBatch.Click
+    Private Sub MenuItem_ProcessBatch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuItem_ProcessBatch.Click
         Dim CheckHydraulicsTemplate As New CheckStructureClass
         Dim flagHide As Boolean
         Dim AngOrHt, ReadNameStr, WriteNameStr As String

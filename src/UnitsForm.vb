@@ -54,7 +54,7 @@ Public Class UnitsForm
 
     End Sub
 
-    Private Sub ListBox_TemperatureUnits_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox_TemperatureUnits.SelectedIndexChanged
+    Private Sub ListBox_TemperatureUnits_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox_TemperatureUnits.SelectedIndexChanged
         fTemperatureUnits = ListBox_TemperatureUnits.SelectedIndex
 
     End Sub
