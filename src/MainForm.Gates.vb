@@ -25,8 +25,8 @@ Partial Public Class MainForm
         Dim ConsecutiveCount As Boolean
         Dim GateType As Single
         Dim SealType As Single
-        Dim YesWootForW, YesWootForQ, YesWootForp1, YesWootForKentrance, YesWootForArc, YesWootForheight As Boolean
-        Dim YesWootForType, YesWootForSeal, YesWootForRadius, YesWootForTrunnion, YesWootForGateWidth, YesWootForRPW As Boolean
+        Dim wMatch, QMatch, p1Match, KentranceMatch, ArcMatch, GateHeightMatch As Boolean
+        Dim TypeMatch, SealTypeMatch, RadiusMatch, TrunnionHeightMatch, GateWidthMatch, MiddlePierWidthMatch As Boolean
 
         '*** First, show information that does not depend on the number of gates selected:
         UnitsLabelMaster.Text = LengthUnitstr(LengthUnits)
@@ -171,78 +171,78 @@ Partial Public Class MainForm
                 TrunnionHeight = CurrGate.TrunnionHeight
                 GateWidth = CurrGate.GateWidth
                 RightPierWidth = CurrGate.RightPierWidth
-                YesWootForW = True
-                YesWootForQ = True
-                YesWootForp1 = True
-                YesWootForKentrance = True
-                YesWootForType = True
-                YesWootForArc = True
-                YesWootForheight = True
-                YesWootForSeal = True
-                YesWootForRadius = True
-                YesWootForTrunnion = True
-                YesWootForGateWidth = True
-                YesWootForRPW = True
+                wMatch = True
+                QMatch = True
+                p1Match = True
+                KentranceMatch = True
+                TypeMatch = True
+                ArcMatch = True
+                GateHeightMatch = True
+                SealTypeMatch = True
+                RadiusMatch = True
+                TrunnionHeightMatch = True
+                GateWidthMatch = True
+                MiddlePierWidthMatch = True
                 FirstItem = False
             Else
                 ' Singles are compared exactly, so two values that differ only by rounding still
                 ' show as "varies".
-                YesWootForW = YesWootForW And (w = CurrGate.GateOpening)
-                YesWootForQ = YesWootForQ And (Q = CurrGate.SetQ)
-                YesWootForp1 = YesWootForp1 And (p1 = CurrGate.p1)
-                YesWootForKentrance = YesWootForKentrance And (g = CurrGate.Kentrance)
-                YesWootForArc = YesWootForArc And (Arc = CurrGate.Arc)
-                YesWootForheight = YesWootForheight And (GateHeight = CurrGate.GateHeight)
-                YesWootForType = YesWootForType And (GateType = CurrGate.GateType)
-                YesWootForSeal = YesWootForSeal And (SealType = CurrGate.SealType)
-                YesWootForRadius = YesWootForRadius And (Radius = CurrGate.Radius)
-                YesWootForTrunnion = YesWootForTrunnion And (TrunnionHeight = CurrGate.TrunnionHeight)
-                YesWootForGateWidth = YesWootForGateWidth And (GateWidth = CurrGate.GateWidth)
+                wMatch = wMatch And (w = CurrGate.GateOpening)
+                QMatch = QMatch And (Q = CurrGate.SetQ)
+                p1Match = p1Match And (p1 = CurrGate.p1)
+                KentranceMatch = KentranceMatch And (g = CurrGate.Kentrance)
+                ArcMatch = ArcMatch And (Arc = CurrGate.Arc)
+                GateHeightMatch = GateHeightMatch And (GateHeight = CurrGate.GateHeight)
+                TypeMatch = TypeMatch And (GateType = CurrGate.GateType)
+                SealTypeMatch = SealTypeMatch And (SealType = CurrGate.SealType)
+                RadiusMatch = RadiusMatch And (Radius = CurrGate.Radius)
+                TrunnionHeightMatch = TrunnionHeightMatch And (TrunnionHeight = CurrGate.TrunnionHeight)
+                GateWidthMatch = GateWidthMatch And (GateWidth = CurrGate.GateWidth)
                 ' A middle pier is shared by two neighbours: it is the right pier of one gate and
                 ' the left pier of the next. So the first gate's right pier is compared with each
                 ' later gate's left pier. The middle-piers box shows a value only if every shared
                 ' pier in the block matches.
-                YesWootForRPW = YesWootForRPW And (RightPierWidth = CurrGate.LeftPierWidth)
+                MiddlePierWidthMatch = MiddlePierWidthMatch And (RightPierWidth = CurrGate.LeftPierWidth)
                 HighGate = j
             End If
         Next j
         ' Matching values are written first and "varies" is written afterwards. A field gets
         ' exactly one of the two.
-        If YesWootForW Then TextBox_w.Text = w * LF
-        If YesWootForQ Then TextBox_Q.Text = Q * QF
-        If YesWootForp1 Then TextBox_p1.Text = p1 * LF
-        If YesWootForKentrance Then TextBox_Kentrance.Text = g
-        If YesWootForArc Then TextBox_GateArc.Text = Arc
-        If YesWootForheight Then TextBox_GateHeight.Text = rgate.TrimmedFormat(GateHeight * LF, "####0.0##")
-        If YesWootForType Then ComboBox_GateType.SelectedIndex = GateType
-        If YesWootForSeal Then ComboBox_GateSeal.SelectedIndex = SealType
-        If YesWootForRadius Then TextBox_Radius.Text = Radius * LF
-        If YesWootForTrunnion Then TextBox_TrunnionHeight.Text = TrunnionHeight * LF
-        If YesWootForGateWidth Then TextBox_GateWidth.Text = GateWidth * LF
+        If wMatch Then TextBox_w.Text = w * LF
+        If QMatch Then TextBox_Q.Text = Q * QF
+        If p1Match Then TextBox_p1.Text = p1 * LF
+        If KentranceMatch Then TextBox_Kentrance.Text = g
+        If ArcMatch Then TextBox_GateArc.Text = Arc
+        If GateHeightMatch Then TextBox_GateHeight.Text = rgate.TrimmedFormat(GateHeight * LF, "####0.0##")
+        If TypeMatch Then ComboBox_GateType.SelectedIndex = GateType
+        If SealTypeMatch Then ComboBox_GateSeal.SelectedIndex = SealType
+        If RadiusMatch Then TextBox_Radius.Text = Radius * LF
+        If TrunnionHeightMatch Then TextBox_TrunnionHeight.Text = TrunnionHeight * LF
+        If GateWidthMatch Then TextBox_GateWidth.Text = GateWidth * LF
         If ConsecutiveCount Then
             TextBox_LeftPierWidth.Text = ThisCheck.Gates.Item(FirstGateToShow).LeftPierWidth * LF
             ' HighGate was last set in the loop above, so it holds the last selected index. For a
             ' consecutive block, that gate's right pier is the block's outer right pier. The first
             ' gate's left pier is the outer left pier.
             TextBox_RightPierWidth.Text = ThisCheck.Gates.Item(HighGate).RightPierWidth * LF
-            If YesWootForRPW Then TextBox_MiddlePiersWidth.Text = RightPierWidth * LF
+            If MiddlePierWidthMatch Then TextBox_MiddlePiersWidth.Text = RightPierWidth * LF
         End If
-        If Not YesWootForW Then TextBox_w.Text = "varies"
-        If Not YesWootForQ Then TextBox_Q.Text = "varies"
-        If Not YesWootForp1 Then TextBox_p1.Text = "varies"
-        If Not YesWootForKentrance Then TextBox_Kentrance.Text = "varies"
-        If Not YesWootForArc Then TextBox_GateArc.Text = "varies"
-        If Not YesWootForheight Then TextBox_GateHeight.Text = "varies"
-        If Not YesWootForType Then ComboBox_GateType.SelectedItem = "varies"
-        If Not YesWootForSeal Then ComboBox_GateSeal.SelectedItem = "varies"
-        If Not YesWootForRadius Then TextBox_Radius.Text = "varies"
-        If Not YesWootForTrunnion Then TextBox_TrunnionHeight.Text = "varies"
-        If Not YesWootForGateWidth Then TextBox_GateWidth.Text = "varies"
+        If Not wMatch Then TextBox_w.Text = "varies"
+        If Not QMatch Then TextBox_Q.Text = "varies"
+        If Not p1Match Then TextBox_p1.Text = "varies"
+        If Not KentranceMatch Then TextBox_Kentrance.Text = "varies"
+        If Not ArcMatch Then TextBox_GateArc.Text = "varies"
+        If Not GateHeightMatch Then TextBox_GateHeight.Text = "varies"
+        If Not TypeMatch Then ComboBox_GateType.SelectedItem = "varies"
+        If Not SealTypeMatch Then ComboBox_GateSeal.SelectedItem = "varies"
+        If Not RadiusMatch Then TextBox_Radius.Text = "varies"
+        If Not TrunnionHeightMatch Then TextBox_TrunnionHeight.Text = "varies"
+        If Not GateWidthMatch Then TextBox_GateWidth.Text = "varies"
         ' The radial group is enabled only when every selected gate has type 0.
-        GroupBox_Radial.Enabled = (YesWootForType And (GateType = 0))
+        GroupBox_Radial.Enabled = (TypeMatch And (GateType = 0))
 
         If ConsecutiveCount Then
-            If Not YesWootForRPW Then TextBox_MiddlePiersWidth.Text = "varies"
+            If Not MiddlePierWidthMatch Then TextBox_MiddlePiersWidth.Text = "varies"
         End If
     End Sub
 
