@@ -217,7 +217,7 @@ Public Class CheckStructureClass
                 ' Energy head = depth + a2·V²/(2g) with g = 9.806 m/s², so internal lengths are
                 ' metres and flows m³/s. Example: y1 = 2.0 m and V = 1.0 m/s give 2.0 + 1.04 × 1.0
                 ' / 19.612 ≈ 2.053 m.
-                H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / 9.806F
+                H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / Gravity
 
                 QFFprev = QresultPrev
                 QresultPrev = 0.0
@@ -295,7 +295,7 @@ Public Class CheckStructureClass
                     V = QresultPrev / A        ' average approach velocity
                 End If
 
-                H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / 9.806F
+                H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / Gravity
 
                 QFFprev = QresultPrev
                 QresultPrev = 0.0
@@ -398,7 +398,7 @@ Public Class CheckStructureClass
                 ' fallback to zero velocity.
                 Dim V As Single = Q / UpstreamSection.FlowArea
 
-                H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / 9.806F
+                H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / Gravity
 
                 Qprev = Q
                 Q = 0.0
@@ -499,7 +499,7 @@ Public Class CheckStructureClass
 
                 Dim V As Single = Q / UpstreamSection.FlowArea
 
-                H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / 9.806F
+                H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / Gravity
 
                 Qprev = Q
                 Q = 0.0
@@ -615,7 +615,7 @@ Public Class CheckStructureClass
 
             Q = FreeFlow2011
             V = Q / UpstreamSection.FlowArea
-            H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / 9.806F
+            H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / Gravity
 
 
             ' H1 is set back to the free-flow head before SubmergenceLimit is read, so each gate's
@@ -645,7 +645,7 @@ Public Class CheckStructureClass
 
                 V = Qprev / UpstreamSection.FlowArea
 
-                H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / 9.806F
+                H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / Gravity
 
                 Dim Qn_minus1 As Single
                 Qn_minus1 = Qprev
@@ -758,7 +758,7 @@ Public Class CheckStructureClass
 
             V = Q / UpstreamSection.FlowArea
 
-            H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / 9.806F
+            H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / Gravity
 
             For Each myGate1 In Gates
 
@@ -835,7 +835,7 @@ Public Class CheckStructureClass
 
             Dim V As Single = Q / UpstreamSection.FlowArea
 
-            H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / 9.806F
+            H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / Gravity
 
             Dim W As Single
             For Each myGate As RadialGateClass In Gates
@@ -879,7 +879,7 @@ Public Class CheckStructureClass
 
             Dim V As Single = Q / UpstreamSection.FlowArea
 
-            H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / 9.806F
+            H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / Gravity
 
             Dim W As Single
             For Each myGate As RadialGateClass In Gates
@@ -915,7 +915,7 @@ Public Class CheckStructureClass
 
             Dim V As Single = Q / UpstreamSection.FlowArea
 
-            H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / 9.806F
+            H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / Gravity
 
             Dim W As Single
             For Each myGate As RadialGateClass In Gates
@@ -949,7 +949,7 @@ Public Class CheckStructureClass
 
             Dim V As Single = Q / UpstreamSection.FlowArea
 
-            H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / 9.806F
+            H1check = UpstreamSection.Depth + a2 * V ^ 2 / 2 / Gravity
 
             Dim W As Single
             For Each myGate As RadialGateClass In Gates

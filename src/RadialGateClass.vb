@@ -376,8 +376,7 @@ Public Class RadialGateClass
             If cGateType = 0 Then
                 ' With the 60° lip angle above and Arc 60, cos(120°) = -0.5, so TopElev = 2 + 1.5
                 ' = 3.5. MaxElev for the same gate is 5.
-                TopElev = CType(cTrunnionHeight - Math.Cos((GateLipAngle_Theta + cArc) * Math.PI / 180.0#) * cRadius, _
-                            Single)
+                TopElev = cTrunnionHeight - Math.Cos((GateLipAngle_Theta + cArc) * Math.PI / 180.0#) * cRadius
             Else
                 TopElev = MyCheck.UpstreamSection.MaxDepth
             End If
@@ -400,8 +399,7 @@ Public Class RadialGateClass
                 ' Example: Radius 3, TrunnionHeight 2 and Arc 60 give asin(2/3) ≈ 41.8° and
                 ' sin(18.2°) ≈ 0.312, so GateHeight ≈ 2.94. TrunnionHeight must not exceed Radius,
                 ' or Asin returns NaN.
-                GateHeight = CType(cRadius * Math.Sin(cArc * Math.PI / 180 - Math.Asin(cTrunnionHeight / cRadius)) + cTrunnionHeight, _
-                    Single)
+                GateHeight = cRadius * Math.Sin(cArc * Math.PI / 180 - Math.Asin(cTrunnionHeight / cRadius)) + cTrunnionHeight
             Else
                 GateHeight = MyCheck.UpstreamSection.MaxDepth
             End If
@@ -449,8 +447,7 @@ Public Class RadialGateClass
             If GateType = 0 Then
                 ' Example: TrunnionHeight 2, Radius 3 and opening 0.5 give acos(0.5) = 60°. If
                 ' |TrunnionHeight - opening| exceeds Radius, Acos returns NaN.
-                GateLipAngle_Theta = CType(Math.Acos((cTrunnionHeight - cGateOpening) / cRadius) * 180 / Math.PI, _
-                                        Single)
+                GateLipAngle_Theta = Math.Acos((cTrunnionHeight - cGateOpening) / cRadius) * 180 / Math.PI
             Else
                 GateLipAngle_Theta = 90
             End If
@@ -576,7 +573,7 @@ Public Class RadialGateClass
             Temperature = MyCheck.WaterTemperature
             ' Worked number: Temperature = 20 gives a denominator of about 991,700 and a viscosity
             ' of about 1.008e-6.
-            KinematicViscosity = CSng(1 / (558695.9254 + 19061.4851# * Temperature + 139.3290437# * (Temperature ^ 2) - 0.49179417# * (Temperature ^ 3)))
+            KinematicViscosity = 1 / (558695.9254 + 19061.4851# * Temperature + 139.3290437# * (Temperature ^ 2) - 0.49179417# * (Temperature ^ 3))
         End Get
     End Property
 
@@ -587,7 +584,7 @@ Public Class RadialGateClass
             Dim CcSharp As Single ' contraction coefficient sharp edge
             RGate.CcFreeCounter = RGate.CcFreeCounter + 1
 
-            theta = CType(GateLipAngle_Theta * Math.PI / 180.0#, Single) 'convert to radians
+            theta = GateLipAngle_Theta * Math.PI / 180.0# 'convert to radians
             If H1 > 0.0! Then
                 r = cGateOpening / H1
             Else
@@ -644,7 +641,7 @@ Public Class RadialGateClass
                 Exit Property
             End If
 
-            theta = CType(GateLipAngle_Theta * Math.PI / 180.0#, Single) 'convert to radians
+            theta = GateLipAngle_Theta * Math.PI / 180.0# 'convert to radians
 
             If H1 > 0.0! Then
                 GateOpen_NO_R = GateOpening / H1
@@ -711,7 +708,7 @@ Public Class RadialGateClass
                 ' The Max keeps the factor at 1.04 or more, which matters when the opening exceeds
                 ' H1 and 1 - ratio² turns negative. Example: Re = 140000 and ratio 0.5 give 1.04 +
                 ' 0.22 × 0.75 × 0.368 ≈ 1.101. At very large Re the factor tends to 1.04.
-                UpstreamEnergyLossFactor = CType(Math.Max(1.04 + 0.22 * (1 - OpeningRatio ^ 2) * Math.Exp(-reynolds / 140000.0!), 1.04), Single)
+                UpstreamEnergyLossFactor = Math.Max(1.04 + 0.22 * (1 - OpeningRatio ^ 2) * Math.Exp(-reynolds / 140000.0!), 1.04)
             End If
         End Get
     End Property
@@ -755,8 +752,7 @@ Public Class RadialGateClass
             VUS = Q / GateWidth / MyCheck.UpstreamSection.Depth
             ' Example: Kentrance = 0.5 with an upstream velocity of 1.0 gives 0.5 / 19.612 ≈
             ' 0.0255 of head.
-            EntranceLoss = CType(Kentrance * VUS ^ 2 / 2 / 9.805999755859375, _
-                                            Single)
+            EntranceLoss = Kentrance * VUS ^ 2 / 2 / Gravity
         End Get
     End Property
 
@@ -817,7 +813,7 @@ Public Class RadialGateClass
     Public ReadOnly Property FreeWeir() As Single
         Get
             RGate.GateFreeWeirCounter = RGate.GateFreeWeirCounter + 1
-            y2 = CType(2.0! * H1 / 3.0!, Single)
+            y2 = 2.0! * H1 / 3.0!
             ye = y2
             FlowModule = "Weir"
             FreeWeir = QEnergy
@@ -861,7 +857,7 @@ Public Class RadialGateClass
                 End If
                 ' H1 - λ·y2 must not be negative. Otherwise Sqrt returns NaN, no exit test passes,
                 ' and the loop ends only at the 100-pass cap.
-                Q3 = CType(ye * GateWidth * Math.Sqrt(19.612! * (H1 - LambdaE2 * y2) / j), Single)
+                Q3 = ye * GateWidth * Math.Sqrt(19.612! * (H1 - LambdaE2 * y2) / j)
 
                 RGate.QEnergyCounter = RGate.QEnergyCounter + 1
                 ' The first pass only records the residual Q - Q3 at the starting Q. Later passes
@@ -938,7 +934,7 @@ Public Class RadialGateClass
                 End If
                 LambdaE2 = PressureDistribution
 
-                Q1 = CType(Q / (kf2 * GateWidth * Math.Sqrt(19.612! * (H1 - LambdaE2 * y2) / kf1)), Single)
+                Q1 = Q / (kf2 * GateWidth * Math.Sqrt(19.612! * (H1 - LambdaE2 * y2) / kf1))
                 If k_conv = 1 Then
                     delta1 = GateOpening - Q1
                     Q3 = GateOpening
@@ -1054,7 +1050,7 @@ Public Class RadialGateClass
                 ' Moves y2 10% toward the tailwater depth above the sill (yj 0.3 and y3 - p3 1.0
                 ' give 0.37). The solver then does not start exactly at yj, where it stops at once
                 ' if the momentum balance favours the jet.
-                If y2 = yj Then y2 = CType(0.9 * y2 + 0.1 * (y3 - p3), Single)
+                If y2 = yj Then y2 = 0.9 * y2 + 0.1 * (y3 - p3)
                 Do
                     i = i + 1
                     OldQ = Q
@@ -1068,7 +1064,7 @@ Public Class RadialGateClass
                     If Q = -1.0! Then Flood = True
                     ' After 10 passes y2 is damped toward its previous value. 2 / 3 is
                     ' floating-point division in VB, so the weights are 1/3 and 2/3.
-                    If i > ItLimit Then y2 = CType(y2 / 3.0! + 2 / 3 * OldY2, Single)
+                    If i > ItLimit Then y2 = y2 / 3.0! + 2 / 3 * OldY2
                     If i > MaxIT Then Flood = True
 
                 Loop Until Err < DynamicTolerance Or Flood
@@ -1124,7 +1120,7 @@ Public Class RadialGateClass
                     If Q = -1.0! Then Flood = True
                     ' Same damping as the orifice case: 1/3 new y2 and 2/3 previous after 10
                     ' passes.
-                    If i > ItLimit Then y2 = CType(y2 / 3.0! + 2 / 3 * OldY2, Single)
+                    If i > ItLimit Then y2 = y2 / 3.0! + 2 / 3 * OldY2
                     If i > MaxIT Then Flood = True
 
                 Loop Until Math.Abs(Q - OldQ) / Q < DynamicTolerance Or Flood
@@ -1154,8 +1150,8 @@ Public Class RadialGateClass
             ' Search interval for the submergence depth: just above the free jet depth to just
             ' below the upstream depth. Each trial depth is set as the tailwater above p3, and the
             ' tailwater is put back before the property returns.
-            s_Sub_lim1 = CType(MyCheck.UpstreamSection.Depth - 0.001, Single)
-            s_Sub_Lim_L = CType(yj + 0.001, Single)
+            s_Sub_lim1 = MyCheck.UpstreamSection.Depth - 0.001
+            s_Sub_Lim_L = yj + 0.001
             s_Sub_Lim = s_Sub_Lim_L
             beta2 = MomentumDistribution
             FreeMom = InputMomentum2011
@@ -1169,15 +1165,15 @@ Public Class RadialGateClass
                 s_Sub_Lim = s_pt1
                 y3 = s_Sub_Lim + p3
                 m1 = FreeMom - ExitMomentum2011
-                s_pt2 = CType(0.25 * s_Sub_lim1 + 0.75 * s_Sub_Lim_L, Single)
+                s_pt2 = 0.25 * s_Sub_lim1 + 0.75 * s_Sub_Lim_L
                 s_Sub_Lim = s_pt2
                 y3 = s_Sub_Lim + p3
                 m2 = FreeMom - ExitMomentum2011
-                s_pt3 = CType(0.5 * s_Sub_lim1 + 0.5 * s_Sub_Lim_L, Single)
+                s_pt3 = 0.5 * s_Sub_lim1 + 0.5 * s_Sub_Lim_L
                 s_Sub_Lim = s_pt3
                 y3 = s_Sub_Lim + p3
                 m3 = FreeMom - ExitMomentum2011
-                s_pt4 = CType(0.75 * s_Sub_lim1 + 0.25 * s_Sub_Lim_L, Single)
+                s_pt4 = 0.75 * s_Sub_lim1 + 0.25 * s_Sub_Lim_L
                 s_Sub_Lim = s_pt4
                 y3 = s_Sub_Lim + p3
                 m4 = FreeMom - ExitMomentum2011
@@ -1286,17 +1282,14 @@ Public Class RadialGateClass
             ' orifice flow.
             If H1 < GateOpening Then
                 ' free weir flow
-                Q1 = CType(1.7114695439884404 * GateWidth * H1 ^ 1.5, _
-                            Single)
+                Q1 = 1.7114695439884404 * GateWidth * H1 ^ 1.5
                 FlowType = "FREE WEIR"
                 Q = Q1
                 FreeFlow = Q1
             ElseIf H1 < 1.5 * GateOpening Then
                 'compute free weir and orifice flows and compare to see which
-                Q1 = CType(1.7114695439884404 * GateWidth * H1 ^ 1.5, _
-                            Single)
-                L_Lim = CType(P * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - P * GateOpening) / Q2), _
-                            Single)
+                Q1 = 1.7114695439884404 * GateWidth * H1 ^ 1.5
+                L_Lim = P * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - P * GateOpening) / Q2)
 
                 If Q1 < L_Lim Then
                     FlowType = "FREE WEIR"
@@ -1311,8 +1304,7 @@ Public Class RadialGateClass
                 End If
             Else
                 'use orifice flow unadjusted for submergence
-                Q1 = CType(P * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - P * GateOpening) / Q2), _
-                            Single)
+                Q1 = P * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - P * GateOpening) / Q2)
                 Q = Q1
                 i = 1
                 Do
@@ -1322,8 +1314,7 @@ Public Class RadialGateClass
                     H1 = Math.Max(0.0!, MyCheck.H1check - p1 - EntranceLoss)
                     L_Lim = Q1
                     Q2 = UpstreamEnergyLossFactor
-                    Q1 = CType(P * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - P * GateOpening) / Q2), _
-                            Single)
+                    Q1 = P * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - P * GateOpening) / Q2)
                     FlowType = "FREE          "
                     i = i + 1
                     ' Shows one message box on the 101st pass, then leaves the loop with the last
@@ -1369,8 +1360,7 @@ Public Class RadialGateClass
                     ' H1. The Min caps the factor at 1, and it stays at 1 up to a ≈ 0.60, since (1
                     ' - 0.60^1.5)^0.385 ≈ 0.786. Above that Q shrinks, which is the same point
                     ' where the label switches to SUBM WEIR.
-                    Q = CType(Q * Math.Min(1.0, ((1.0 - ARatio ^ 1.5) ^ 0.385) / 0.786125), _
-                            Single)
+                    Q = Q * Math.Min(1.0, ((1.0 - ARatio ^ 1.5) ^ 0.385) / 0.786125)
                     If ARatio > 0.6 Then
                         FlowType = "SUBM WEIR"
                     Else
@@ -1388,7 +1378,7 @@ Public Class RadialGateClass
                 FlowType = "FREE          "
             Else
                 'first guess
-                If y2 = yj Then y2 = CType(0.9 * y2 + 0.1 * (y3 - p3), Single)
+                If y2 = yj Then y2 = 0.9 * y2 + 0.1 * (y3 - p3)
                 FlowType = "SUBM."
 
                 Dim i As Integer
@@ -1403,7 +1393,7 @@ Public Class RadialGateClass
                     ' Signed relative change; the Abs is taken in the exit test below.
                     Err = (Q - OldQ) / Q
                     If Q = -1.0! Then Flood = True
-                    If i > ItLimit Then y2 = CType(y2 / 3.0! + 2 / 3 * OldY2, Single)
+                    If i > ItLimit Then y2 = y2 / 3.0! + 2 / 3 * OldY2
                     If i > MaxIt Then
                         Flood = True
                     End If
@@ -1445,7 +1435,7 @@ Public Class RadialGateClass
             ThisGateOpen = GateOpening
             ' An opening below 1% of H1 is raised to that value so the first WEnergy pass starts
             ' from a usable opening.
-            If GateOpening < 0.01 * H1 Then GateOpening = CType(0.01 * H1, Single)
+            If GateOpening < 0.01 * H1 Then GateOpening = 0.01 * H1
 
             QOld = Q
             Q = SetQ
@@ -1540,7 +1530,7 @@ Public Class RadialGateClass
             End If
             ThisGateOpen = GateOpening
 
-            If GateOpening < 0.01 * H1 Then GateOpening = CType(0.01 * H1, Single)
+            If GateOpening < 0.01 * H1 Then GateOpening = 0.01 * H1
 
             QOld = Q
             Q = SetQ
@@ -1575,7 +1565,7 @@ Public Class RadialGateClass
                 Exit Property
             End If
             ThisGateOpen = GateOpening
-            If GateOpening < 0.01 * H1 Then GateOpening = CType(0.01 * H1, Single)
+            If GateOpening < 0.01 * H1 Then GateOpening = 0.01 * H1
 
             QOld = Q
             Q = SetQ
@@ -1583,23 +1573,19 @@ Public Class RadialGateClass
             kf2 = 0.7! 'should be ContractionCoefficientFree(was 0.979988)
             ' Start value from the orifice equation with Cc 0.7 and loss factor 1.02. Example:
             ' SetQ 5, width 2 and H1 2 give sqrt(38.45) ≈ 6.20 and an opening of about 0.58.
-            GateOpening = CType(SetQ / kf2 / GateWidth / Math.Sqrt(19.612! * H1 / kf1), _
-                            Single)
+            GateOpening = SetQ / kf2 / GateWidth / Math.Sqrt(19.612! * H1 / kf1)
             i = 0
             Do
                 i = i + 1
                 stk_New = GateOpening
                 kf2 = CcFree
                 kf1 = UpstreamEnergyLossFactor
-                k = CType(kf2 * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - kf2 * GateOpening) / kf1) - SetQ, _
-                            Single)
+                k = kf2 * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - kf2 * GateOpening) / kf1) - SetQ
                 ' Newton step with a forward difference taken 0.1% above the current opening.
-                GateOpening = CType(GateOpening * 1.001, _
-                          Single)
+                GateOpening = GateOpening * 1.001
 
                 kf2 = CcFree
-                k1 = CType(kf2 * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - kf2 * GateOpening) / kf1) - SetQ, _
-                            Single)
+                k1 = kf2 * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - kf2 * GateOpening) / kf1) - SetQ
                 DE = (k1 - k) / (GateOpening - stk_New)
                 GateOpening = stk_New - k / DE
                 ' After 50 passes the search gives up: 0 in both results and FlowType ERR-1, with
@@ -1637,12 +1623,10 @@ Public Class RadialGateClass
                 Solve_M_for_y2_withQfixed()
                 ' kf2 and kf1 here still hold the free values from the loop above. The second
                 ' evaluation uses the submerged coefficient at the new opening.
-                GateOpening = CType(Q / kf2 / GateWidth * Math.Sqrt(kf1 / (19.612! * (H1 - y2 + Ecorr))), _
-                            Single)
+                GateOpening = Q / kf2 / GateWidth * Math.Sqrt(kf1 / (19.612! * (H1 - y2 + Ecorr)))
                 kf2 = ContractionCoefficient
                 kf1 = UpstreamEnergyLossFactor
-                GateOpening = CType(Q / kf2 / GateWidth * Math.Sqrt(kf1 / (19.612! * (H1 - y2 + Ecorr))), _
-                            Single)
+                GateOpening = Q / kf2 / GateWidth * Math.Sqrt(kf1 / (19.612! * (H1 - y2 + Ecorr)))
                 Err = System.Math.Abs(1.0! - Der / GateOpening)
             Loop Until Err < 0.00001! Or i > 50
             ' The converged y2 is below the opening, so the tailwater stays under the lip.
@@ -1682,22 +1666,18 @@ Public Class RadialGateClass
             Q = SetQ
             kf2 = 0.7! 'should be ContractionCoefficientFree(was 0.979988)
             kf1 = 1.02! 'approx upstream
-            GateOpening = CType(SetQ / kf2 / GateWidth / Math.Sqrt(19.612! * H1 / kf1), _
-                            Single)
+            GateOpening = SetQ / kf2 / GateWidth / Math.Sqrt(19.612! * H1 / kf1)
             i = 0
             Do
                 i = i + 1 'test to make sure not stuck in iterative loop
                 kf2 = CcFree
                 kf1 = UpstreamEnergyLossFactor
-                k = CType(kf2 * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - kf2 * GateOpening) / kf1) - SetQ, _
-                            Single)
+                k = kf2 * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - kf2 * GateOpening) / kf1) - SetQ
                 stk_New = GateOpening
-                GateOpening = CType(GateOpening * 1.001, _
-                            Single)
+                GateOpening = GateOpening * 1.001
                 kf1 = UpstreamEnergyLossFactor
                 kf2 = CcFree
-                k1 = CType(kf2 * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - kf2 * GateOpening) / kf1) - SetQ, _
-                            Single)
+                k1 = kf2 * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - kf2 * GateOpening) / kf1) - SetQ
                 DE = (k1 - k) / (GateOpening - stk_New)
                 GateOpening = stk_New - k / DE
                 ' After 50 passes: 0 in both results and FlowType ERR-2.
@@ -1730,8 +1710,7 @@ Public Class RadialGateClass
             ' Momentum flux beta2·Q·Vj plus the hydrostatic force on width B at depth y2, plus the
             ' wall and pier forces. beta2 is set here as a side effect.
             r = beta2 * Q * Vj
-            z = CType(GateWidth * 9.806! * y2 ^ 2 / 2, _
-                            Single)
+            z = GateWidth * Gravity * y2 ^ 2 / 2
             InputMomentum = r + z + WallForce
         End Get
     End Property
@@ -1744,7 +1723,7 @@ Public Class RadialGateClass
             Dim la1 As Single
             ' la1 = 2λ - 1 scales the pressure term; with λ = 1 it is 1.
             la1 = 2.0! * PressureDistribution - 1.0!
-            z = GateWidth * 9.806! * (la1 * y2 * y2) / 2.0!
+            z = GateWidth * Gravity * (la1 * y2 * y2) / 2.0!
             beta2 = MomentumDistribution
             r = beta2 * Q * Vj
             InputMomentum2011 = r + z + WallForce2011
@@ -1764,8 +1743,7 @@ Public Class RadialGateClass
             If MyCheck.Gates.Count = 1 Or MyCheck.PiersExtendThruTailwater Then
                 TotPierWidth = 0.0!
             Else
-                TotPierWidth = CType(0.5 * (LeftPierWidth + RightPierWidth),
-                        Single)
+                TotPierWidth = 0.5 * (LeftPierWidth + RightPierWidth)
             End If
 
             RelWidth = (TotPierWidth + GateWidth) / GateWidth
@@ -1778,7 +1756,7 @@ Public Class RadialGateClass
             If GateNum = 1 Or GateNum = MyCheck.Gates.Count Then
                 ' For the first and last gate of multi-gate configurations, and all single gate configurations,
                 '    compute the force on downstream walls below gate and pier below gate
-                DWalW = CType(0.5 * (MyCheck.DownstreamSection.BottomWidth - MyCheck.TotalWidth), Single)
+                DWalW = 0.5 * (MyCheck.DownstreamSection.BottomWidth - MyCheck.TotalWidth)
                 AvgWidth = MyCheck.DownstreamSection.Z
                 If MyCheck.Gates.Count = 1 Then
                     AvgWidth = AvgWidth * 2.0!
@@ -1805,19 +1783,15 @@ Public Class RadialGateClass
                 ResultantDepth = pwall * y3 + (1.0! - pwall) * (y2 + p3)
             End If
             ' NOW COMPUTE FORCE ON DOWNSTREAM WALLS BELOW GATE AND PIER BELOW GATE
-            PTot = CType(TotPierWidth * 9.806! * PWalW ^ 2 / 2.0!,
-                        Single)
-            PWal = CType(DWalW * 9.806! * ResultantDepth ^ 2 / 2.0!,
-                        Single)
+            PTot = TotPierWidth * Gravity * PWalW ^ 2 / 2.0!
+            PWal = DWalW * Gravity * ResultantDepth ^ 2 / 2.0!
 
             ' Force on a side wall of slope AvgWidth: 9.806·Z·d³/6.
-            Mxsection = CType(9.806! * AvgWidth * ResultantDepth ^ 3 / 6.0!,
-                        Single)
+            Mxsection = Gravity * AvgWidth * ResultantDepth ^ 3 / 6.0!
             MM = ResultantDepth
             ' Force on the face of the downstream step of height p3, between depths MM and MM -
             ' p3.
-            Bottomwalls = CType(GateWidth * 9.806! * (MM ^ 2 - (MM - p3) ^ 2) / 2.0!,
-                        Single)
+            Bottomwalls = GateWidth * Gravity * (MM ^ 2 - (MM - p3) ^ 2) / 2.0!
             WallForce2011 = PTot + PWal + Mxsection + Bottomwalls
         End Get
     End Property
@@ -1833,13 +1807,11 @@ Public Class RadialGateClass
             If MyCheck.Gates.Count = 1 Or MyCheck.PiersExtendThruTailwater Then
                 d = 0.0!
             Else
-                d = CType(0.5 * (LeftPierWidth + RightPierWidth), _
-                            Single)
+                d = 0.5 * (LeftPierWidth + RightPierWidth)
             End If
             'new code to find downstream pier width below gate
             If GateNum = 1 Or GateNum = MyCheck.Gates.Count Then
-                d = CType(d + 0.5 * (MyCheck.DownstreamSection.BottomWidth - MyCheck.TotalWidth), _
-                        Single)
+                d = d + 0.5 * (MyCheck.DownstreamSection.BottomWidth - MyCheck.TotalWidth)
                 Py = MyCheck.DownstreamSection.Z
                 If MyCheck.Gates.Count = 1 Then
                     Py = Py * 2.0!
@@ -1848,14 +1820,11 @@ Public Class RadialGateClass
             Else
                 Py = 0.0!
             End If
-            Px = CType(d * 9.806! * ADepth ^ 2 / 2.0!, _
-                            Single)
+            Px = d * Gravity * ADepth ^ 2 / 2.0!
             Dim PZ As Single
-            PZ = CType(9.806! * Py * ADepth ^ 3 / 6.0!, _
-                            Single)
+            PZ = Gravity * Py * ADepth ^ 3 / 6.0!
             Dim PD As Single
-            PD = CType(PD + GateWidth * 9.806! * (ADepth ^ 2 - (ADepth - p3) ^ 2) / 2.0!, _
-                            Single)
+            PD = PD + GateWidth * Gravity * (ADepth ^ 2 - (ADepth - p3) ^ 2) / 2.0!
             WallForce = Px + PZ + PD
         End Get
     End Property
@@ -1879,18 +1848,15 @@ Public Class RadialGateClass
                 AvgPierHeight = (DepthB + y2) / 2.0!
                 If (GateNum <> 1) And (GateNum <> MyCheck.Gates.Count) Then AvgPierHeight = AvgPierHeight * 2.0!
             Else
-                PearsWidthA = CType(0.5 * (LeftPierWidth + RightPierWidth),
-                            Single)
+                PearsWidthA = 0.5 * (LeftPierWidth + RightPierWidth)
                 AvgPierHeight = 0.0!
             End If
 
             If GateNum = 1 Or GateNum = MyCheck.Gates.Count Then
-                PearsWidthA = CType(PearsWidthA + 0.5 * (MyCheck.DownstreamSection.BottomWidth - MyCheck.TotalWidth),
-                            Single)
+                PearsWidthA = PearsWidthA + 0.5 * (MyCheck.DownstreamSection.BottomWidth - MyCheck.TotalWidth)
                 wallwidth = MyCheck.DownstreamSection.Z
                 ' Sloped wall length over the average depth, scaled by sqrt(1 + Z²).
-                ResultantDepth = CType((DepthB + y2) / 2.0! * Math.Sqrt(1.0 + wallwidth ^ 2),
-                        Single)
+                ResultantDepth = (DepthB + y2) / 2.0! * Math.Sqrt(1.0 + wallwidth ^ 2)
                 If MyCheck.Gates.Count = 1 Then
                     wallwidth = wallwidth * 2.0!
                     ResultantDepth = ResultantDepth * 2.0!
@@ -1909,8 +1875,7 @@ Public Class RadialGateClass
             RB = (Vb + VIEB) / 2.0!
             CdragB = ResultantDepth + AvgPierHeight + PearsWidthA + GateWidth
             MomentumBA = 1.015! * Q * VIEB
-            MomentumBB = CType((GateWidth + PearsWidthA) * 9.806! * DepthB ^ 2 / 2.0! + wallwidth * 9.806! * DepthB ^ 3 / 6.0!,
-                          Single)
+            MomentumBB = (GateWidth + PearsWidthA) * Gravity * DepthB ^ 2 / 2.0! + wallwidth * Gravity * DepthB ^ 3 / 6.0!
 
             ' Drag over length L3 uses the squared mean of the jet and downstream velocities,
             ' times the wetted obstruction length.
@@ -1949,18 +1914,18 @@ Public Class RadialGateClass
                     AvgPierHeightDownstream = AvgPierHeightDownstream * 2.0!
                 End If
             Else
-                PearsWidthA = CType(0.5 * (LeftPierWidth + RightPierWidth), Single)
+                PearsWidthA = 0.5 * (LeftPierWidth + RightPierWidth)
                 AvgPierHeightUpstream = 0.0!
                 AvgPierHeightDownstream = 0.0!
             End If
             ' (1.5) Determine average height of walls over the depth of the pier
             If GateNum = 1 Or GateNum = MyCheck.Gates.Count Then
-                PearsWidthA = CType(PearsWidthA + 0.5 * (MyCheck.DownstreamSection.BottomWidth - MyCheck.TotalWidth), Single)
+                PearsWidthA = PearsWidthA + 0.5 * (MyCheck.DownstreamSection.BottomWidth - MyCheck.TotalWidth)
                 wall_t1 = MyCheck.DownstreamSection.Z
                 ' Compute both upstream and downstream average wall heights as these will be passed to the shape coefficient function
                 '   Note that the shape coefficient takes a weighted average of pier and wall heights
-                ResultantDepthS = CType(DepthB * Math.Sqrt(1.0 + wall_t1 ^ 2), Single)
-                ResultantDepthB = CType(y2 * Math.Sqrt(1.0 + wall_t1 ^ 2), Single)
+                ResultantDepthS = DepthB * Math.Sqrt(1.0 + wall_t1 ^ 2)
+                ResultantDepthB = y2 * Math.Sqrt(1.0 + wall_t1 ^ 2)
                 If MyCheck.Gates.Count = 1 Then
                     wall_t1 = wall_t1 * 2.0!
                     ResultantDepthB = ResultantDepthB * 2.0!
@@ -1980,14 +1945,14 @@ Public Class RadialGateClass
             CdragSB2 = AvgPierHeightDownstream + ResultantDepthS + PearsWidthA + GateWidth
 
             BMB = beta3 * Q * VeB
-            MomentumBBB = CType((GateWidth + PearsWidthA) * 9.806! * DepthB ^ 2 / 2.0! + wall_t1 * 9.806! * DepthB ^ 3 / 6.0!, Single)
-            MomentumBFS = CType(C_Drag * L3 * ((1.0! - ratio) * CdragSB * VsB ^ 2 + ratio * CdragSB2 * VeB ^ 2) / 2.0, Single)
+            MomentumBBB = (GateWidth + PearsWidthA) * Gravity * DepthB ^ 2 / 2.0! + wall_t1 * Gravity * DepthB ^ 3 / 6.0!
+            MomentumBFS = C_Drag * L3 * ((1.0! - ratio) * CdragSB * VsB ^ 2 + ratio * CdragSB2 * VeB ^ 2) / 2.0
 
             ' Averages the upstream and downstream obstruction lengths.
             factor = (CdragSB + CdragSB2) / 2.0!
             VsB = Q / y2 / GateWidth
             RB = (VsB + VeB) / 2.0!
-            MomentumBFS = CType(C_Drag * L3 * RB ^ 2 / 2.0 * factor, Single)
+            MomentumBFS = C_Drag * L3 * RB ^ 2 / 2.0 * factor
             ExitMomentum2011 = BMB + MomentumBBB + MomentumBFS
         End Get
     End Property
@@ -2019,8 +1984,7 @@ Public Class RadialGateClass
             If H1 - y2 + Ecorr < 0.0! Then
                 stj_new_1 = 0.0!
             Else
-                stj_new_1 = CType(System.Math.Sqrt(19.612! * (H1 - (y2 - Ecorr)) / kf1), _
-                            Single)
+                stj_new_1 = System.Math.Sqrt(19.612! * (H1 - (y2 - Ecorr)) / kf1)
             End If
 
             CoefDisch1 = ContractionCoefficient * GateOpening * GateWidth
@@ -2038,8 +2002,7 @@ Public Class RadialGateClass
                 ty = Math.Min(ty, Math.Abs(st2))
             End If
             st1 = y2
-            y2 = CType(0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1), _
-                        Single)
+            y2 = 0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1)
             DE = InputMomentum() - ExitMomentum() - st2
 
             DD = DE / (y2 - st1)
@@ -2050,8 +2013,7 @@ Public Class RadialGateClass
             Do
                 ' The step is halved up to five times until y2 stays at or below the upstream
                 ' depth above the sill; after that the midpoint toward that depth is used.
-                stj = CType(y2 - st2 / DD / 2 ^ Iter, _
-                        Single)
+                stj = y2 - st2 / DD / 2 ^ Iter
                 Iter = Iter + 1
 
                 If stj < yj Then
@@ -2060,8 +2022,7 @@ Public Class RadialGateClass
                     stj = (y2 + y3 - p3) / 2.0!
                 End If
                 If Iter > 5 Then
-                    stj = CType(0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1), _
-                        Single)
+                    stj = 0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1)
                     C = True
                 End If
             Loop While Not (C Or stj <= MyCheck.UpstreamSection.Depth - p1)
@@ -2085,8 +2046,7 @@ Public Class RadialGateClass
             ' Recompute Q to be consistent with y2
             kf1 = UpstreamEnergyLossFactor
             ' Q is recomputed from the converged y2 so that Q and y2 agree.
-            Q = CType(ContractionCoefficient * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - y2 + Ecorr) / kf1),
-                        Single)
+            Q = ContractionCoefficient * GateOpening * GateWidth * Math.Sqrt(19.612! * (H1 - y2 + Ecorr) / kf1)
         End If
     End Sub
     Private Sub Solve_M_for_y2_Q_Ecorr2011()
@@ -2126,7 +2086,7 @@ Public Class RadialGateClass
             If y2 = yj And st2 > 0.0! Then StopFlag = True
             st1 = y2
             ' Forward difference taken 0.1% above y2.
-            y2 = CType(y2 * 1.001, Single) 'increase y2 for computing derivative
+            y2 = y2 * 1.001 'increase y2 for computing derivative
             DE = InputMomentum2011 - ExitMomentum2011 - st2
 
             DD = DE / (y2 - st1)
@@ -2135,18 +2095,17 @@ Public Class RadialGateClass
             C = False
             Iteration = 0
             Do
-                stj = CType(y2 - ty_New * st2 / DD / 2 ^ Iteration, _
-                        Single)
+                stj = y2 - ty_New * st2 / DD / 2 ^ Iteration
                 Iteration = Iteration + 1
                 ' Keeps the trial y2 between yj and the upstream depth above the sill.
                 If stj < yj Then stj = yj
                 If Iteration > 10 Then
-                    stj = CType(0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1), Single)
+                    stj = 0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1)
                     C = True
                 End If
             Loop While Not (C Or stj <= MyCheck.UpstreamSection.Depth - p1 And stj >= yj)
 
-            If stj < yj Then stj = CType(yj * 1.001, Single)
+            If stj < yj Then stj = yj * 1.001
             ' Submerged flow is capped at the free flow QFF.
             If Q > QFF Then Q = QFF
             ' After 20 non-improving passes the Newton step is halved; after 40 the result is
@@ -2210,8 +2169,7 @@ Public Class RadialGateClass
                 ty_New = Math.Min(ty_New, Math.Abs(st1_New))
             End If
             st1 = y2
-            y2 = CType(0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1),
-                 Single)
+            y2 = 0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1)
             beta2 = MomentumDistribution
             DE = InputMomentum() - ExitMomentum() - st1_New
 
@@ -2221,12 +2179,10 @@ Public Class RadialGateClass
             C = False
             Iter = 0
             Do
-                stj = CType(y2 - st1_New / DD / 2 ^ Iter,
-                        Single)
+                stj = y2 - st1_New / DD / 2 ^ Iter
                 Iter = Iter + 1
                 If Iter > 5 Then
-                    stj = CType(0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1),
-                        Single)
+                    stj = 0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1)
                     C = True
                 End If
             Loop While Not (C Or stj <= MyCheck.UpstreamSection.Depth - p1)
@@ -2267,8 +2223,7 @@ Public Class RadialGateClass
             Err = Math.Abs(st1_New / st2)
 
             st1 = y2
-            y2 = CType(0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1),
-                 Single)
+            y2 = 0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1)
             beta2 = MomentumDistribution
             DE = InputMomentum2011() - ExitMomentum2011() - st1_New
 
@@ -2278,12 +2233,10 @@ Public Class RadialGateClass
             C = False
             Iter = 0
             Do
-                stj = CType(y2 - st1_New / DD / 2 ^ Iter,
-                        Single)
+                stj = y2 - st1_New / DD / 2 ^ Iter
                 Iter = Iter + 1
                 If Iter > 5 Then
-                    stj = CType(0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1),
-                        Single)
+                    stj = 0.5 * y2 + 0.5 * (MyCheck.UpstreamSection.Depth - p1)
                     C = True
                 End If
             Loop While Not (C Or stj <= MyCheck.UpstreamSection.Depth - p1)
