@@ -112,8 +112,8 @@ Public Class CanvasClass
     ''' The angle is in degrees. 0 points toward lower y and 90 toward lower x.
     ''' </summary>
     Public Sub DrawRay(ByVal myPen As Pen, ByVal x1 As Single, ByVal y1 As Single, ByVal angle As Single, ByVal distance As Single)
-        Dim x2 As Single = CSng(x1 - distance * Math.Sin(angle * Math.PI / 180))
-        Dim y2 As Single = CSng(y1 - distance * Math.Cos(angle * Math.PI / 180))
+        Dim x2 As Single = x1 - distance * Math.Sin(angle * Math.PI / 180)
+        Dim y2 As Single = y1 - distance * Math.Cos(angle * Math.PI / 180)
         myGraph.DrawLine(myPen, Me.X(x1), Me.Y(y1), Me.X(x2), Me.Y(y2))
     End Sub
 

@@ -56,16 +56,16 @@ Partial Public Class MainForm
             ' sender.Name and sender.Text are late-bound, which relies on Option Strict Off.
             Select Case sender.Name
                 Case "TextBox_FreeRowMin"
-                    RGate.FreeFlow_min = CSng(VB.Val(sender.Text) / QF)
+                    RGate.FreeFlow_min = VB.Val(sender.Text) / QF
                 Case "TextBox_FreeRowMax"
-                    RGate.FreeFlow_max = CSng(VB.Val(sender.Text) / QF)
+                    RGate.FreeFlow_max = VB.Val(sender.Text) / QF
             End Select
         Else
             Select Case sender.Name
                 Case "TextBox_FreeRowMin"
-                    RGate.FreeGate_min = CSng(VB.Val(sender.Text) / LF)
+                    RGate.FreeGate_min = VB.Val(sender.Text) / LF
                 Case "TextBox_FreeRowMax"
-                    RGate.FreeGate_max = CSng(VB.Val(sender.Text) / LF)
+                    RGate.FreeGate_max = VB.Val(sender.Text) / LF
             End Select
         End If
         FlagFreeRatingTableFresh = False
@@ -78,9 +78,9 @@ Partial Public Class MainForm
     ComboBox_FreeRowInc.SelectedIndexChanged
         RGate.FileNeedsSaved = True
         If RGate.FreeRatingType = 0 Then
-            RGate.FreeFlow_increment = CSng(VB.Val(ComboBox_FreeRowInc.Text))
+            RGate.FreeFlow_increment = VB.Val(ComboBox_FreeRowInc.Text)
         Else
-            RGate.FreeGate_increment = CSng(VB.Val(ComboBox_FreeRowInc.Text))
+            RGate.FreeGate_increment = VB.Val(ComboBox_FreeRowInc.Text)
         End If
         FlagFreeRatingTableFresh = False
         Button_FreePrintRating.Enabled = False
@@ -93,9 +93,9 @@ Partial Public Class MainForm
     TextBox_Freey1Max.TextChanged
         Select Case sender.Name
             Case "TextBox_Freey1Min"
-                RGate.Freey1_min = CSng(VB.Val(sender.Text) / LF)
+                RGate.Freey1_min = VB.Val(sender.Text) / LF
             Case "TextBox_Freey1Max"
-                RGate.Freey1_max = CSng(VB.Val(sender.Text) / LF)
+                RGate.Freey1_max = VB.Val(sender.Text) / LF
         End Select
         FlagFreeRatingTableFresh = False
         Button_FreePrintRating.Enabled = False
@@ -106,7 +106,7 @@ Partial Public Class MainForm
     Private Sub ComboBox_Freey1Increment_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
     ComboBox_Freey1Increment.SelectedIndexChanged
         RGate.FileNeedsSaved = True
-        RGate.Freey1_increment = CSng(VB.Val(sender.text))
+        RGate.Freey1_increment = VB.Val(sender.text)
         FlagFreeRatingTableFresh = False
         Button_FreePrintRating.Enabled = False
         Button_FreeClipRating.Enabled = False
@@ -202,7 +202,7 @@ Partial Public Class MainForm
         Dim SavedGateOpening As Single
 
         ReDim FreeRatingTableData(NFreeRows, NFreeColumns)
-        FreeProgressBar.Maximum = CInt(NFreeRows * NFreeColumns)
+        FreeProgressBar.Maximum = NFreeRows * NFreeColumns
 
         ' SavedFreeFlow holds the upstream depth, which the loops overwrite per column and which
         ' is put back afterwards.
@@ -228,7 +228,7 @@ Partial Public Class MainForm
         For IRow = 1 To NFreeRows
             ' Rows run downward from the max. Example: max 10, increment 0.5 gives 10, 9.5, 9 for
             ' rows 1 to 3.
-            row = CSng(CDbl(TextBox_FreeRowMax.Text) - ((IRow - 1) * CDbl(ComboBox_FreeRowInc.Text)))
+            row = CDbl(TextBox_FreeRowMax.Text) - ((IRow - 1) * CDbl(ComboBox_FreeRowInc.Text))
             If RGate.FreeRatingType = 0 Then
                 QSum = row / QF
             Else
@@ -236,8 +236,8 @@ Partial Public Class MainForm
             End If
             For IColumn = 1 To NFreeColumns
                 ' Columns run upward from the minimum upstream depth.
-                column = CSng(CDbl(TextBox_Freey1Min.Text) + ((IColumn - 1) * CDbl(ComboBox_Freey1Increment.Text)))
-                column = CSng(column / LF)
+                column = CDbl(TextBox_Freey1Min.Text) + ((IColumn - 1) * CDbl(ComboBox_Freey1Increment.Text))
+                column = column / LF
                 If RGate.FreeRatingType = 1 Then
                     If RadioButton_FreeAllGates.Checked Then
                         For GateIndex = 0 To ThisCheck.Gates.Count - 1
@@ -301,8 +301,8 @@ Partial Public Class MainForm
                     Do
                         JGate = JGate + 1
                         PrevComputedFreeRatingFlow = ThisCheck.FreeFlow2011
-                        MeanFirstGuessFreeOpening = CSng(MeanFirstGuessFreeOpening * ( _
-                            ((QSum / PrevComputedFreeRatingFlow) - 1) * (2 / 3) + 1))
+                        MeanFirstGuessFreeOpening = MeanFirstGuessFreeOpening * ( _
+                            ((QSum / PrevComputedFreeRatingFlow) - 1) * (2 / 3) + 1)
                         If RadioButton_FreeAllGates.Checked Then
                             For GateIndex = 0 To ThisCheck.Gates.Count - 1
                                 ThisCheck.Gates(GateIndex).GateOpening = MeanFirstGuessFreeOpening
@@ -324,7 +324,7 @@ Partial Public Class MainForm
                 End If
                 ' -1 never exceeds a non-negative result, so failed cells do not raise the
                 ' maximum.
-                FreeMaxResult = CSng(Math.Max(FreeMaxResult, FreeRatingTableData(IRow, IColumn)))
+                FreeMaxResult = Math.Max(FreeMaxResult, FreeRatingTableData(IRow, IColumn))
                 FreeProgressBar.Value = FreeProgressBar.Value + 1
             Next IColumn
         Next IRow
@@ -424,7 +424,7 @@ Partial Public Class MainForm
 
         ' Characters of row heading text per scroll step. Example: 120 characters over a range of
         ' 1 to 61 gives 122 / 61 = 2.
-        RowMultiplier = CSng((Len(FreeRowHeadingsText) + 2) / (VScrollBarFree.Maximum - VScrollBarFree.Minimum + 1))
+        RowMultiplier = (Len(FreeRowHeadingsText) + 2) / (VScrollBarFree.Maximum - VScrollBarFree.Minimum + 1)
         TextBox_FreeRowLabels.Text = VB.Mid(FreeRowHeadingsText, CInt((VScrollBarFree.Value - 1) * _
         RowMultiplier + 1), CInt(RowMultiplier * (FreeVisibleRows + 3)))
         ScrollFreeRatingTable()

@@ -456,8 +456,8 @@ Partial Public Class MainForm
             ' Arc angle is the angle from the sill up to trunnion level plus the angle from
             ' trunnion level to the top of the leaf. With r = 10, trunnion 5 and height 10:
             ' asin(0.5) + asin(0.5) = 30 + 30 = 60 degrees.
-            Side1LeverAngle = CSng(Math.Asin(Side1LeverHt / r) + Math.Asin((GateHeight - Side1LeverHt) / r))
-            Side1LeverAngle = CSng(Side1LeverAngle * 180 / Math.PI)
+            Side1LeverAngle = Math.Asin(Side1LeverHt / r) + Math.Asin((GateHeight - Side1LeverHt) / r)
+            Side1LeverAngle = Side1LeverAngle * 180 / Math.PI
         End If
 
         RedrawStructureNeeded = True

@@ -305,24 +305,24 @@ Partial Public Class MainForm
         ' 400.
         If TabControl1.Height > 0.75 * TabControl1.Width Then
             'picturebox_profile on top, picturebox_check below
-            PictureBox_GateProfile.Left = CInt(TabL)
-            PictureBox_GateProfile.Width = CInt(BoxW)
-            PictureBox_GateProfile.Height = CInt(p * BoxH - 8)
-            PictureBox_Check.Left = CInt(TabL)
+            PictureBox_GateProfile.Left = TabL
+            PictureBox_GateProfile.Width = BoxW
+            PictureBox_GateProfile.Height = p * BoxH - 8
+            PictureBox_Check.Left = TabL
             PictureBox_Check.Top = PictureBox_GateProfile.Bottom + 16
-            PictureBox_Check.Width = CInt(BoxW)
-            PictureBox_Check.Height = CInt((1 - p) * BoxH - 8)
+            PictureBox_Check.Width = BoxW
+            PictureBox_Check.Height = (1 - p) * BoxH - 8
         Else
             'picturebox_profile and picturebox_check side-by-side
-            PictureBox_GateProfile.Left = CInt(TabL)
+            PictureBox_GateProfile.Left = TabL
             ' Side by side, each box gets half the width less 8. With BoxW = 600: 292 + 16 + 292 =
             ' 600.
-            PictureBox_GateProfile.Width = CInt(BoxW / 2 - 8)
-            PictureBox_GateProfile.Height = CInt(BoxH)
-            PictureBox_Check.Top = CInt(BoxT)
+            PictureBox_GateProfile.Width = BoxW / 2 - 8
+            PictureBox_GateProfile.Height = BoxH
+            PictureBox_Check.Top = BoxT
             PictureBox_Check.Left = PictureBox_GateProfile.Right + 16
-            PictureBox_Check.Width = CInt(BoxW / 2 - 8)
-            PictureBox_Check.Height = CInt(BoxH)
+            PictureBox_Check.Width = BoxW / 2 - 8
+            PictureBox_Check.Height = BoxH
         End If
 
     End Sub

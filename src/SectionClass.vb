@@ -52,7 +52,7 @@ Public Class SectionClass
                     Return BottomWidth + 2 * Depth
                 Case 1
                     ' Each sloped side is Depth*sqrt(1+Z^2). The example gives 5.61.
-                    Return CSng(BottomWidth + 2 * Depth * Math.Sqrt(1 + Z ^ 2))
+                    Return BottomWidth + 2 * Depth * Math.Sqrt(1 + Z ^ 2)
             End Select
             Return 0
         End Get
