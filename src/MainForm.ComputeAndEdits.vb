@@ -16,10 +16,10 @@ Partial Public Class MainForm
         SuppressDrawing = True     'startup
 
         ThisCheck.Name = "New gate structure"
-        ThisCheck.UpstreamSection.Shape = 1
+        ThisCheck.UpstreamSection.Shape = shape_Trapezoid
         ThisCheck.UpstreamSection.BottomWidth = 50
         ThisCheck.UpstreamSection.Z = 0.25
-        ThisCheck.DownstreamSection.Shape = 1
+        ThisCheck.DownstreamSection.Shape = shape_Trapezoid
         ThisCheck.DownstreamSection.BottomWidth = 60
         ThisCheck.DownstreamSection.Z = 0.1
 
@@ -424,7 +424,7 @@ Partial Public Class MainForm
         NRows = 1 + Int((CDbl(TextBox_y3Max.Text) - CDbl(TextBox_y3Min.Text)) / CDbl(ComboBox_yIncrement.Text) + 0.5)
         ' RatingType 0 tables hold lengths, so they are scaled by LF. Any other type holds flows
         ' and is scaled by QF.
-        If RatingType = 0 Then
+        If RatingType = cGateOpenings Then
             ConversionFactor = LF
         Else
             ConversionFactor = QF
@@ -434,7 +434,7 @@ Partial Public Class MainForm
     Private Sub SizeFreeRatingTable()
         NFreeColumns = 1 + Int((CDbl(TextBox_Freey1Max.Text) - CDbl(TextBox_Freey1Min.Text)) / CDbl(ComboBox_Freey1Increment.Text) + 0.5)
         NFreeRows = 1 + Int((CDbl(TextBox_FreeRowMax.Text) - CDbl(TextBox_FreeRowMin.Text)) / CDbl(ComboBox_FreeRowInc.Text) + 0.5)
-        If FreeRatingType = 0 Then
+        If FreeRatingType = cGateOpenings Then
             FreeRatingConversionFactor = LF
         Else
             FreeRatingConversionFactor = QF

@@ -52,7 +52,7 @@ Partial Public Class MainForm
 
         ' What the row range means depends on the rating type: discharges in one mode, gate
         ' openings in the other.
-        If RGate.FreeRatingType = 0 Then
+        If RGate.FreeRatingType = cGateOpenings Then
             ' sender.Name and sender.Text are late-bound, which relies on Option Strict Off.
             Select Case sender.Name
                 Case "TextBox_FreeRowMin"
@@ -77,7 +77,7 @@ Partial Public Class MainForm
     Private Sub ComboBox_FreeRowInc_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
     ComboBox_FreeRowInc.SelectedIndexChanged
         RGate.FileNeedsSaved = True
-        If RGate.FreeRatingType = 0 Then
+        If RGate.FreeRatingType = cGateOpenings Then
             RGate.FreeFlow_increment = VB.Val(ComboBox_FreeRowInc.Text)
         Else
             RGate.FreeGate_increment = VB.Val(ComboBox_FreeRowInc.Text)
@@ -116,7 +116,7 @@ Partial Public Class MainForm
     Private Sub ComboBox_FreePrecision_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
     ComboBox_FreePrecision.SelectedIndexChanged
         RGate.FileNeedsSaved = True
-        If RGate.FreeRatingType = 1 Then
+        If RGate.FreeRatingType = cTotalFlow Then
             RGate.FreeFlowPrecision = CSng(ComboBox_FreePrecision.Text)
         Else
             RGate.FreeGateOpeningPrecision = CSng(ComboBox_FreePrecision.Text)
@@ -211,7 +211,7 @@ Partial Public Class MainForm
         ' Openings, and in discharge mode also SetQ, are saved and cleared for every gate.
         ' Unselected gates stay cleared for the whole table, so only the rated gates carry
         ' openings or flows. All are restored after the loops.
-        If RGate.FreeRatingType = 1 Then
+        If RGate.FreeRatingType = cTotalFlow Then
             For JGate = 0 To ThisCheck.Gates.Count - 1
                 FirstGuessOpeningVector(JGate) = ThisCheck.Gates(JGate).GateOpening
                 ThisCheck.Gates(JGate).GateOpening = Nothing
@@ -229,7 +229,7 @@ Partial Public Class MainForm
             ' Rows run downward from the max. Example: max 10, increment 0.5 gives 10, 9.5, 9 for
             ' rows 1 to 3.
             row = CDbl(TextBox_FreeRowMax.Text) - ((IRow - 1) * CDbl(ComboBox_FreeRowInc.Text))
-            If RGate.FreeRatingType = 0 Then
+            If RGate.FreeRatingType = cGateOpenings Then
                 QSum = row / QF
             Else
                 SavedGateOpening = row / LF
@@ -238,7 +238,7 @@ Partial Public Class MainForm
                 ' Columns run upward from the minimum upstream depth.
                 column = CDbl(TextBox_Freey1Min.Text) + ((IColumn - 1) * CDbl(ComboBox_Freey1Increment.Text))
                 column = column / LF
-                If RGate.FreeRatingType = 1 Then
+                If RGate.FreeRatingType = cTotalFlow Then
                     If RadioButton_FreeAllGates.Checked Then
                         For GateIndex = 0 To ThisCheck.Gates.Count - 1
                             ThisCheck.Gates(GateIndex).GateOpening = SavedGateOpening
@@ -252,7 +252,7 @@ Partial Public Class MainForm
                     FreeRatingTableData(IRow, IColumn) = ThisCheck.FreeFlow2011
                     If Not ThisCheck.Converged Then FreeRatingTableData(IRow, IColumn) = -1
                 End If
-                If RGate.FreeRatingType = 0 Then
+                If RGate.FreeRatingType = cGateOpenings Then
                     If RadioButton_FreeAllGates.Checked Then
                         NGates = ThisCheck.Gates.Count
                         For GateIndex = 0 To ThisCheck.Gates.Count - 1
@@ -331,7 +331,7 @@ Partial Public Class MainForm
 
         ThisCheck.UpstreamSection.Depth = SavedFreeFlow
 
-        If RGate.FreeRatingType = 1 Then
+        If RGate.FreeRatingType = cTotalFlow Then
             For JGate = 0 To ThisCheck.Gates.Count - 1
                 ThisCheck.Gates(JGate).GateOpening = FirstGuessOpeningVector(JGate)
             Next JGate

@@ -100,7 +100,7 @@ Partial Public Class MainForm
             TextBox_LeftPierWidth.Text = CurrGate.LeftPierWidth * LF
             TextBox_RightPierWidth.Text = CurrGate.RightPierWidth * LF
             TextBox_MiddlePiersWidth.Text = ""
-            GroupBox_Radial.Enabled = (CurrGate.GateType = 0)
+            GroupBox_Radial.Enabled = (CurrGate.GateType = type_Radial)
             ' The left pier of the first gate and the right pier of the last gate are outer walls
             ' of the row. They are locked here.
             LastGate = ListBox_Gates.Items.Count - 1
@@ -239,7 +239,7 @@ Partial Public Class MainForm
         If Not TrunnionHeightMatch Then TextBox_TrunnionHeight.Text = "varies"
         If Not GateWidthMatch Then TextBox_GateWidth.Text = "varies"
         ' The radial group is enabled only when every selected gate has type 0.
-        GroupBox_Radial.Enabled = (TypeMatch And (GateType = 0))
+        GroupBox_Radial.Enabled = (TypeMatch And (GateType = type_Radial))
 
         If ConsecutiveCount Then
             If Not MiddlePierWidthMatch Then TextBox_MiddlePiersWidth.Text = "varies"
@@ -305,14 +305,14 @@ Partial Public Class MainForm
                     End With
                     GatePtr = ThisCheck.Gates.Item(0)
                     With GatePtr
-                        .GateType = 0
+                        .GateType = type_Radial
                         .Arc = 60
                         .GateWidth = 15
                         .H1 = ThisCheck.UpstreamSection.Depth
                         .LeftPierWidth = 0
                         .Radius = 15
                         .RightPierWidth = 0
-                        .SealType = 0
+                        .SealType = seal_Sharp
                         .TrunnionHeight = 12
                         .Cca = 0.61
                         .Ccb = 0

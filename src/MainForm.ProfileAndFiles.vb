@@ -185,7 +185,7 @@ Partial Public Class MainForm
             .p1 = Val(TextBox_p1.Text) / LF
             ' A radial gate uses its radius. Other gates use the largest of 4*width, 6*opening,
             ' |p1| and |p3|: width 2, opening 0.5 and p1 0.3 give 8.
-            ShutterDepth = IIf(.GateType = 0, .Radius, Math.Max(Math.Max(4 * .GateWidth, 6 * .GateOpening), Math.Max(Math.Abs(.p1), Math.Abs(.p3))))
+            ShutterDepth = IIf(.GateType = type_Radial, .Radius, Math.Max(Math.Max(4 * .GateWidth, 6 * .GateOpening), Math.Max(Math.Abs(.p1), Math.Abs(.p3))))
         End With
 
         ' find the maximum gate radius and depth to be shown.
@@ -265,7 +265,7 @@ Partial Public Class MainForm
 
             DsFloorY = c9
 
-            If RadialParams.GateType = 0 Then
+            If RadialParams.GateType = type_Radial Then
                 ' It's radial, draw the trunnion and the arc
                 ltrunny = 0.02 * RadialParams.Radius
                 .FillEllipse(LightGrayFillBrush, a8, a9, ltrunny, ltrunny)
@@ -276,11 +276,11 @@ Partial Public Class MainForm
                 .DrawRay(GateRadiusPen, a8, a9, RadialParams.GateLipAngle_Theta + 0.08 * RadialParams.Arc, RadialParams.Radius)
                 .DrawRay(GateRadiusPen, a8, a9, RadialParams.GateLipAngle_Theta + 0.92 * RadialParams.Arc, RadialParams.Radius)
                 Select Case RadialParams.SealType
-                    Case 0
-                    Case 1
+                    Case seal_Sharp
+                    Case seal_HardRubberBar
                         STopFillBrush.Width = 2
                         .DrawArc(STopFillBrush, a8, a9, ltrunny, ltrunny, 90 + RadialParams.GateLipAngle_Theta, 0.05 * RadialParams.Arc)
-                    Case 2
+                    Case seal_MusicNote
                         STopFillBrush.Color = Color.Black
                         BlackFillbrush.Color = Color.Black
                         STopFillBrush.Width = 1
@@ -306,7 +306,7 @@ Partial Public Class MainForm
             ' An upstream depth below the opening or above the gate top is replaced by mid-gate
             ' height so the water line still meets the gate face.
             If a6 < RadialParams.GateOpening Or a6 > (RadialParams.TopElev + RadialParams.p1) Then a6 = 0.5 * (RadialParams.GateOpening + RadialParams.TopElev) + RadialParams.p1
-            If RadialParams.GateType = 0 Then
+            If RadialParams.GateType = type_Radial Then
                 ' It's a radial gate.
                 lcy3 = Math.Asin((a6 - RadialParams.p1 - RadialParams.TrunnionHeight) / RadialParams.Radius)
                 a6a = a8 - (RadialParams.Radius * Math.Cos(lcy3))
@@ -339,7 +339,7 @@ Partial Public Class MainForm
             ' Computed for every gate type but used only when the gate is radial.
             lcy3 = Math.Asin((a6 - RadialParams.p1 - RadialParams.TrunnionHeight) / RadialParams.Radius)
 
-            If RadialParams.GateType = 0 Then
+            If RadialParams.GateType = type_Radial Then
                 a4 = (a8 - (RadialParams.Radius * Math.Cos(lcy3)))
             Else
                 a4 = p1label
@@ -355,7 +355,7 @@ Partial Public Class MainForm
             ' Draw the gate arc and skin
             WaterSurfacePen.Width = 1
             lcy3 = Math.Asin(((RadialParams.GateOpening - RadialParams.TrunnionHeight) / RadialParams.Radius))
-            If RadialParams.GateType = 0 Then
+            If RadialParams.GateType = type_Radial Then
                 a4 = (a8 - (RadialParams.Radius * Math.Cos(lcy3)))
             Else
                 a4 = p1label
@@ -406,7 +406,7 @@ Partial Public Class MainForm
                     ' if we are in submerged flow
                     cx1 = a4
                     cy1 = Math.Max(RadialParams.GateOpening, RadialParams.y2)
-                    If RadialParams.GateType = 0 Then
+                    If RadialParams.GateType = type_Radial Then
                         lcy3 = Math.Asin(((cy1 - RadialParams.TrunnionHeight) / RadialParams.Radius))
                         cx1 = (a8 - (RadialParams.Radius * Math.Cos(lcy3)))
                     End If
@@ -545,7 +545,7 @@ Partial Public Class MainForm
                 UpdateRecentFiles(inputfilename)
                 Me.Text = inputfilename & " - " & ProgName
                 ThisFilename = inputfilename
-                If RatingType = 0 Then
+                If RatingType = cGateOpenings Then
                     RadioButton_ComputeGate.Checked = True
                 Else
                     RadioButton_ComputeFlow.Checked = True

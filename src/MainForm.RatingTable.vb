@@ -254,7 +254,7 @@ Partial Public Class MainForm
         ' The loops below overwrite openings, SetQ and depths on the shared RGate.ThisCheck.
         ' Originals are saved first and put back after the table is filled. For a flow table
         ' (RatingType 1), every gate is closed first so that only the rated gates pass flow.
-        If RGate.RatingType = 1 Then
+        If RGate.RatingType = cTotalFlow Then
             For k = 0 To RGate.ThisCheck.Gates.Count - 1
                 GateOpening(k) = RGate.ThisCheck.Gates.Item(k).GateOpening
                 RGate.ThisCheck.Gates.Item(k).GateOpening = 0
@@ -291,7 +291,7 @@ Partial Public Class MainForm
             For j = 1 To NColumns
                 y1 = CDbl(TextBox_y1Min.Text) + (j - 1) * CDbl(ComboBox_yIncrement.Text)
                 y1 = y1 / RGate.LF
-                If RGate.RatingType = 1 Then
+                If RGate.RatingType = cTotalFlow Then
                     RGate.ThisCheck.UpstreamSection.Depth = y1
                     RGate.ThisCheck.DownstreamSection.Depth = y3
                     RatingTableData(i, j) = RGate.ThisCheck.SubmergedFlow2011
@@ -301,7 +301,7 @@ Partial Public Class MainForm
                     End If
                 End If
                 'Added Aug 2011
-                If RGate.RatingType = 0 Then
+                If RGate.RatingType = cGateOpenings Then
                     ' A cell is only solved when y1 exceeds y3 minus the bed drop. Example:
                     ' BedDrop 0.5 and y3 3.0 need y1 above 2.5. Every other cell gets the -1
                     ' sentinel.
@@ -398,7 +398,7 @@ Partial Public Class MainForm
         RGate.ThisCheck.UpstreamSection.Depth = OldY1
         RGate.ThisCheck.DownstreamSection.Depth = OldY3
 
-        If RGate.RatingType = 1 Then
+        If RGate.RatingType = cTotalFlow Then
             For k = 0 To RGate.ThisCheck.Gates.Count - 1
                 RGate.ThisCheck.Gates.Item(k).GateOpening = GateOpening(k)
             Next 'Index k
@@ -423,7 +423,7 @@ Partial Public Class MainForm
         Dim gate As RadialGateClass
         For Each gate In RGate.ThisCheck.Gates
             With gate
-                If .GateType = 1 Then Return True
+                If .GateType = type_Slide Then Return True
             End With
         Next
         Return False
@@ -554,7 +554,7 @@ Partial Public Class MainForm
         Button_ClipRating.Enabled = False
         Button_ComputeRating.Enabled = True
         ClearTable()
-        If RGate.RatingType = 0 Then
+        If RGate.RatingType = cGateOpenings Then
             ' Val gives 0 for non-numeric text instead of throwing. The page value is read as a
             ' flow when RatingType is 0, otherwise as an opening, and scaled to model units.
             RGate.Rating_Q = Val(TextBox_PageValue.Text) / RGate.QF
@@ -609,7 +609,7 @@ Partial Public Class MainForm
 
     Private Sub ComboBox_Precision_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_Precision.SelectedIndexChanged
         RGate.FileNeedsSaved = True
-        If RGate.RatingType = 1 Then
+        If RGate.RatingType = cTotalFlow Then
             RGate.FlowPrecision = CSng(ComboBox_Precision.Text)
         Else
             RGate.GateOpeningPrecision = CSng(ComboBox_Precision.Text)

@@ -83,7 +83,7 @@ Partial Public Class MainForm
         RatingInfo = "WinGate - CHECK STRUCTURE GATE RATING" & vbCrLf & vbCrLf
         RatingInfo = RatingInfo & "CHECK STRUCTURE NAME: " & ThisCheck.Name & vbCrLf & vbCrLf
 
-        If RatingType = 1 Then
+        If RatingType = cTotalFlow Then
             ' Selecting every gate in the list is reported the same as choosing all gates.
             If RadioButtonAllGates.Checked = True Or ListBox_GatesToRate.SelectedItems.Count = ThisCheck.Gates.Count Then
                 RatingInfo = RatingInfo & "     TOTAL DISCHARGE RATING FOR " & ThisCheck.Gates.Count & " GATE"
@@ -95,7 +95,7 @@ Partial Public Class MainForm
             End If
             ' Rating_Gate is scaled by LF for display here, while Rating_Q below is scaled by QF.
             RatingInfo = RatingInfo & "Gate setting = " & TrimmedFormat(Rating_Gate * LF, "####0.000") & " " & UnitsAbbrev & vbCrLf & vbCrLf
-        ElseIf RatingType = 0 Then
+        ElseIf RatingType = cGateOpenings Then
             RatingInfo = RatingInfo & "     GATE OPENINGS -- " & UnitsAbbrev & vbCrLf & vbCrLf
             RatingInfo = RatingInfo & "Total number of gates in check structure = " & ThisCheck.Gates.Count & vbCrLf
 
@@ -202,7 +202,7 @@ Partial Public Class MainForm
         RatingInfo = "WinGate - CHECK STRUCTURE GATE RATING - FREE FLOW" & vbCrLf & vbCrLf
         RatingInfo = RatingInfo & "CHECK STRUCTURE NAME: " & ThisCheck.Name & vbCrLf & vbCrLf
 
-        If FreeRatingType = 1 Then
+        If FreeRatingType = cTotalFlow Then
             If RadioButton_FreeAllGates.Checked = True Or ListBox_FreeGatesToRate.SelectedItems.Count = ThisCheck.Gates.Count Then
                 RatingInfo = RatingInfo & "     TOTAL DISCHARGE RATING FOR " & ThisCheck.Gates.Count & " GATE"
                 If ThisCheck.Gates.Count > 1 Then RatingInfo = RatingInfo & "S"
@@ -215,7 +215,7 @@ Partial Public Class MainForm
             ' heading below.
             variablestr = "gate"
             variablestr2 = UnitsAbbrev
-        ElseIf FreeRatingType = 0 Then
+        ElseIf FreeRatingType = cGateOpenings Then
             RatingInfo = RatingInfo & "     GATE OPENINGS -- " & UnitsAbbrev & vbCrLf & vbCrLf
             RatingInfo = RatingInfo & "Total number of gates in check structure = " & ThisCheck.Gates.Count & vbCrLf
 
@@ -633,7 +633,7 @@ Partial Public Class MainForm
     Private Sub ChooseRatingType(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles RadioButton_ComputeFlow.CheckedChanged
 
         If RadioButton_ComputeGate.Checked Then
-            RatingType = 0
+            RatingType = cGateOpenings
             LabelFixedVarUnits.Text = FlowAbbrev(FlowUnits) & " (total)"
             Button_ComputeRating.Text = "Compute Gate Settings..."
             LabelPrecisionUnits.Text = UnitsLabelMaster.Text
@@ -648,7 +648,7 @@ Partial Public Class MainForm
             ComboBox_Precision.Text = GateOpeningPrecision
             LabelRatingType.Text = "At discharge ="
         Else
-            RatingType = 1
+            RatingType = cTotalFlow
             LabelFixedVarUnits.Text = UnitsLabelMaster.Text
             Button_ComputeRating.Text = "Compute Total Discharges..."
             LabelPrecisionUnits.Text = FlowAbbrev(FlowUnits)
@@ -674,7 +674,7 @@ Partial Public Class MainForm
     Private Sub ChooseFreeRatingType(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles RadioButton_FreeComputeFlow.CheckedChanged
 
         If RadioButton_FreeComputeGate.Checked Then
-            FreeRatingType = 0
+            FreeRatingType = cGateOpenings
             Button_FreeComputeRating.Text = "Compute Gate Settings..."
             LabelFreePrecisionUnits.Text = UnitsLabelMaster.Text
             LabelFreeDepthIncUnits.Text = UnitsLabelMaster.Text
@@ -686,7 +686,7 @@ Partial Public Class MainForm
             Label_FreeRows2.Text = "Rate"
             Label_FreeRows3.Text = "(" & UnitsLabelQ.Text & ")"
         Else
-            FreeRatingType = 1
+            FreeRatingType = cTotalFlow
             Button_FreeComputeRating.Text = "Compute Total Discharges..."
             LabelFreePrecisionUnits.Text = FlowAbbrev(FlowUnits)
             LabelFreeDepthIncUnits.Text = UnitsLabelMaster.Text

@@ -127,7 +127,7 @@ Partial Public Class MainForm
                 .DownstreamSection.Depth = .DownstreamSection.Depth * OldLF / LF
 
                 'take the extra measure of trying to convert the water temperature also.  What the heck too....
-                If (OriginalTemperatureUnits = 0) And (TemperatureUnits = 1) Then
+                If (OriginalTemperatureUnits = cCelsius) And (TemperatureUnits = cFahrenheit) Then
                     ' The converted value is accepted only when it falls strictly between 0 and
                     ' 100 in the new unit, otherwise the old number is kept and the user is
                     ' warned. For example 50 degF gives 10 degC and 20 degC gives 68 degF, but 30
@@ -135,7 +135,7 @@ Partial Public Class MainForm
                     OLDTemp = (.WaterTemperature - 32) * 5 / 9 'convert degF to degC
                     If OLDTemp > 0 And OLDTemp < 100 Then .WaterTemperature = OLDTemp Else _
                     MsgBox("Water temperature was adjusted to prevent an unreasonable value.  Please check and revise as necessary.")
-                ElseIf (OriginalTemperatureUnits = 1) And (TemperatureUnits = 0) Then
+                ElseIf (OriginalTemperatureUnits = cFahrenheit) And (TemperatureUnits = cCelsius) Then
                     OLDTemp = (.WaterTemperature * 9 / 5) + 32  'convert degC to degF
                     If OLDTemp > 0 And OLDTemp < 100 Then .WaterTemperature = OLDTemp Else _
                     MsgBox("Water temperature was adjusted to prevent an unreasonable value.  Please check and revise as necessary.")
@@ -350,11 +350,11 @@ Partial Public Class MainForm
         'Handle the Upstream Section
         With ThisCheck
             'Approach channel shape. 0 denotes rectangular, 1 denotes trapezoidal
-            If .UpstreamSection.Shape = 0 Then
+            If .UpstreamSection.Shape = shape_Rectangle Then
                 ' Under Option Strict Off, 1 converts to True. A shape other than 0 or 1 leaves
                 ' both radio buttons as they were.
                 RadioButton_RectangularApproach.Checked = 1
-            ElseIf .UpstreamSection.Shape = 1 Then
+            ElseIf .UpstreamSection.Shape = shape_Trapezoid Then
                 RadioButton_TrapezoidalApproach.Checked = 1
             End If
             ' The Single is converted to text without TrimmedFormat, so it shows full precision.
@@ -367,9 +367,9 @@ Partial Public Class MainForm
         'Handle Downstream Section. "b3 = w + p1 +p2 + ...etc.
         With ThisCheck
             'Tailwater channel shape. 0 denotes rectangular, 1 denotes trapezoidal
-            If .DownstreamSection.Shape = 0 Then
+            If .DownstreamSection.Shape = shape_Rectangle Then
                 RadioButton_RectangularTailwater.Checked = 1
-            ElseIf .DownstreamSection.Shape = 1 Then
+            ElseIf .DownstreamSection.Shape = shape_Trapezoid Then
                 RadioButton_TrapezoidalTailwater.Checked = 1
             End If
             TextBox_b3.Text = .DownstreamSection.BottomWidth * LF

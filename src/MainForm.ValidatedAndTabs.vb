@@ -187,7 +187,7 @@ Partial Public Class MainForm
             TextBox_RatingTable.Text = ""
             FullRatingTable = ""
 
-            If RatingType = 0 Then
+            If RatingType = cGateOpenings Then
                 TextBox_PageValue.Text = CStr(Rating_Q * QF)
                 ' A zero rating flow falls back to the check's total set flow.
                 If Rating_Q = 0 Then TextBox_PageValue.Text = CStr(ThisCheck.TotalSetQ * QF)
@@ -233,7 +233,7 @@ Partial Public Class MainForm
             TextBox_FreeRatingTable.Text = ""
             FullFreeRatingTable = ""
 
-            If FreeRatingType = 0 Then
+            If FreeRatingType = cGateOpenings Then
                 RadioButton_FreeComputeGate.Checked = True
                 ComboBox_FreePrecision.Text = FreeGateOpeningPrecision
             Else
@@ -242,7 +242,7 @@ Partial Public Class MainForm
             End If
             TextBox_Freey1Min.Text = TrimmedFormat(Freey1_min * LF, "##0.000")
             TextBox_Freey1Max.Text = TrimmedFormat(Freey1_max * LF, "##0.000")
-            If FreeRatingType = 0 Then
+            If FreeRatingType = cGateOpenings Then
                 TextBox_FreeRowMin.Text = TrimmedFormat(FreeFlow_min * QF, "##0.000")
                 TextBox_FreeRowMax.Text = TrimmedFormat(FreeFlow_max * QF, "##0.000")
             Else
@@ -350,14 +350,14 @@ Partial Public Class MainForm
         UnitsLabel21.Text = UnitsLabel19.Text
         UnitsLabelQ.Text = FlowAbbrev(FlowUnits)
         LabelFreeDepthIncUnits.Text = UnitsLabelMaster.Text
-        If FreeRatingType = 0 Then
+        If FreeRatingType = cGateOpenings Then
             LabelFreePrecisionUnits.Text = UnitsLabelMaster.Text
             Label_FreeRows3.Text = "(" & UnitsLabelQ.Text & ")"
         Else
             LabelFreePrecisionUnits.Text = FlowAbbrev(FlowUnits)
             Label_FreeRows3.Text = UnitsLabel19.Text
         End If
-        If RatingType = 0 Then
+        If RatingType = cGateOpenings Then
             LabelPrecisionUnits.Text = UnitsLabelMaster.Text
         Else
             LabelPrecisionUnits.Text = FlowAbbrev(FlowUnits)

@@ -59,7 +59,7 @@ Partial Public Class MainForm
                 warning = TemperatureC(CSng(Val(sender.Text)))
 
                 If warning <= 0 Or warning >= 100 Then
-                    If TemperatureUnits = 0 Then
+                    If TemperatureUnits = cCelsius Then
                         temperatureUnitsDescription = "0 to 100°C."
                     Else
                         temperatureUnitsDescription = "32 to 212°F."

@@ -199,10 +199,10 @@ Friend Module RGate
         ' usable value.
         SaveSettingsOnExit = True
         Username = "unknown"
-        LengthUnits = 0
-        FlowUnits = 0
-        VelUnits = 0
-        TemperatureUnits = 0
+        LengthUnits = cMeters
+        FlowUnits = cCMS
+        VelUnits = cMPS
+        TemperatureUnits = cCelsius
 
         Dim AllSettings As Object
         Dim i As Integer
@@ -297,95 +297,95 @@ NoSettings:
         ' separator: "." from "1.1", "," from "1,1".
         DecimalDelimiter = Mid(Format(1.1, "General Number"), 2, 1)
 
-        Shapestr(0) = "Rectangle"
-        Shapestr(1) = "Trapezoid"
+        Shapestr(shape_Rectangle) = "Rectangle"
+        Shapestr(shape_Trapezoid) = "Trapezoid"
 
-        LengthUnitstr(0) = "m"
-        LengthUnitstr(1) = "cm"
-        LengthUnitstr(2) = "mm"
-        LengthUnitstr(3) = "ft"
-        LengthUnitstr(4) = "in"
+        LengthUnitstr(cMeters) = "m"
+        LengthUnitstr(cCM) = "cm"
+        LengthUnitstr(cMM) = "mm"
+        LengthUnitstr(cFeet) = "ft"
+        LengthUnitstr(cInches) = "in"
 
-        LongLengthUnitstr(0) = "meters"
-        LongLengthUnitstr(1) = "centimeters"
-        LongLengthUnitstr(2) = "millimeters"
-        LongLengthUnitstr(3) = "feet"
-        LongLengthUnitstr(4) = "inches"
+        LongLengthUnitstr(cMeters) = "meters"
+        LongLengthUnitstr(cCM) = "centimeters"
+        LongLengthUnitstr(cMM) = "millimeters"
+        LongLengthUnitstr(cFeet) = "feet"
+        LongLengthUnitstr(cInches) = "inches"
 
-        LengthUnitFactor(0) = 1
-        LengthUnitFactor(1) = 100
-        LengthUnitFactor(2) = 1000
-        LengthUnitFactor(3) = 3.28084
-        LengthUnitFactor(4) = 39.37008
+        LengthUnitFactor(cMeters) = 1
+        LengthUnitFactor(cCM) = 100
+        LengthUnitFactor(cMM) = 1000
+        LengthUnitFactor(cFeet) = 3.28084
+        LengthUnitFactor(cInches) = 39.37008
 
-        FlowUnitstr(0) = "cu. m/s"
-        FlowUnitstr(1) = "liters/sec"
-        FlowUnitstr(2) = "Megaliters/hr"
-        FlowUnitstr(3) = "Megaliters/day"
-        FlowUnitstr(4) = "cu. ft/s"
-        FlowUnitstr(5) = "acre-feet/hr"
-        FlowUnitstr(6) = "U.S. gallons per minute"
-        FlowUnitstr(7) = "million U.S. gallons per day"
-        FlowUnitstr(8) = "AZ miner's inches (40/cfs)"
-        FlowUnitstr(9) = "ID miner's inches (50/cfs)"
+        FlowUnitstr(cCMS) = "cu. m/s"
+        FlowUnitstr(cLPS) = "liters/sec"
+        FlowUnitstr(cDAM3HR) = "Megaliters/hr"
+        FlowUnitstr(cMLday) = "Megaliters/day"
+        FlowUnitstr(cCFS) = "cu. ft/s"
+        FlowUnitstr(cACFTHR) = "acre-feet/hr"
+        FlowUnitstr(cGPM) = "U.S. gallons per minute"
+        FlowUnitstr(cMGD) = "million U.S. gallons per day"
+        FlowUnitstr(cMI40) = "AZ miner's inches (40/cfs)"
+        FlowUnitstr(cMI50) = "ID miner's inches (50/cfs)"
         FlowUnitstr(cMIColo) = "CO miner's inches (38.4/cfs)"
 
-        FlowAbbrev(0) = "m^3/s"
-        FlowAbbrev(1) = "L/s"
-        FlowAbbrev(2) = "ML/hr"
-        FlowAbbrev(3) = "ML/day"
-        FlowAbbrev(4) = "cfs"
-        FlowAbbrev(5) = "ac-ft/hr"
-        FlowAbbrev(6) = "gpm"
-        FlowAbbrev(7) = "mgd"
-        FlowAbbrev(8) = "MI(40)"
-        FlowAbbrev(9) = "MI(50)"
+        FlowAbbrev(cCMS) = "m^3/s"
+        FlowAbbrev(cLPS) = "L/s"
+        FlowAbbrev(cDAM3HR) = "ML/hr"
+        FlowAbbrev(cMLday) = "ML/day"
+        FlowAbbrev(cCFS) = "cfs"
+        FlowAbbrev(cACFTHR) = "ac-ft/hr"
+        FlowAbbrev(cGPM) = "gpm"
+        FlowAbbrev(cMGD) = "mgd"
+        FlowAbbrev(cMI40) = "MI(40)"
+        FlowAbbrev(cMI50) = "MI(50)"
         FlowAbbrev(cMIColo) = "MI(CO)"
 
-        FlowUnitFactor(0) = 1
-        FlowUnitFactor(1) = 1000
-        FlowUnitFactor(2) = 3.6
+        FlowUnitFactor(cCMS) = 1
+        FlowUnitFactor(cLPS) = 1000
+        FlowUnitFactor(cDAM3HR) = 3.6
         ' 3.6 ML/hr per m^3/s times 24 hours gives 86.4 ML/day.
-        FlowUnitFactor(3) = FlowUnitFactor(2) * 24
-        FlowUnitFactor(4) = 35.314667
+        FlowUnitFactor(cMLday) = FlowUnitFactor(cDAM3HR) * 24
+        FlowUnitFactor(cCFS) = 35.314667
         ' 35.314667 cfs times 3600 s over 43560 cu. ft per acre-foot gives about 2.9186 ac-ft/hr
         ' per m^3/s.
-        FlowUnitFactor(5) = FlowUnitFactor(4) * 3600 / 43560
+        FlowUnitFactor(cACFTHR) = FlowUnitFactor(cCFS) * 3600 / 43560
         ' 35.314667 cfs times 7.48052 gallons per cu. ft is about 264.17 gallons per second; times
         ' 60 that is about 15850 gpm per m^3/s.
-        FlowUnitFactor(6) = FlowUnitFactor(4) * 7.48052 * 60
+        FlowUnitFactor(cGPM) = FlowUnitFactor(cCFS) * 7.48052 * 60
         ' Gallons per minute times 1440 minutes per day, over 1,000,000, gives about 22.82 mgd per
         ' m^3/s.
-        FlowUnitFactor(7) = FlowUnitFactor(6) * 60 * 24 / 1000000
-        FlowUnitFactor(8) = FlowUnitFactor(4) * 40
-        FlowUnitFactor(9) = FlowUnitFactor(4) * 50
-        FlowUnitFactor(cMIColo) = FlowUnitFactor(4) * 38.4
+        FlowUnitFactor(cMGD) = FlowUnitFactor(cGPM) * 60 * 24 / 1000000
+        FlowUnitFactor(cMI40) = FlowUnitFactor(cCFS) * 40
+        FlowUnitFactor(cMI50) = FlowUnitFactor(cCFS) * 50
+        FlowUnitFactor(cMIColo) = FlowUnitFactor(cCFS) * 38.4
 
-        VelUnitstr(0) = "m/s"
-        VelUnitstr(1) = "ft/s"
-        VelUnitFactor(0) = 1
-        VelUnitFactor(1) = 3.28084
+        VelUnitstr(cMPS) = "m/s"
+        VelUnitstr(cFPS) = "ft/s"
+        VelUnitFactor(cMPS) = 1
+        VelUnitFactor(cFPS) = 3.28084
 
-        TemperatureUnitstr(0) = "°C"
-        TemperatureUnitstr(1) = "°F"
+        TemperatureUnitstr(cCelsius) = "°C"
+        TemperatureUnitstr(cFahrenheit) = "°F"
 
-        Secs_per(0) = 1
-        Secs_per(1) = 60
-        Secs_per(2) = 3600
-        Secs_per(3) = 86400
-        Label_time(0) = "second"
-        Label_time(1) = "minute"
-        Label_time(2) = "hour"
-        Label_time(3) = "day"
+        Secs_per(cSecond) = 1
+        Secs_per(cMinute) = 60
+        Secs_per(cHour) = 3600
+        Secs_per(cDay) = 86400
+        Label_time(cSecond) = "second"
+        Label_time(cMinute) = "minute"
+        Label_time(cHour) = "hour"
+        Label_time(cDay) = "day"
 
-        Sealstr(0) = "Sharp-edged"
-        Sealstr(1) = "Hard rubber bar"
-        Sealstr(2) = "Music note"
+        Sealstr(seal_Sharp) = "Sharp-edged"
+        Sealstr(seal_HardRubberBar) = "Hard rubber bar"
+        Sealstr(seal_MusicNote) = "Music note"
         Sealstr(3) = "varies"
 
-        GateType_string(0) = "Radial"
-        GateType_string(1) = "Slide"
-        GateType_string(2) = "Weir"
+        GateType_string(type_Radial) = "Radial"
+        GateType_string(type_Slide) = "Slide"
+        GateType_string(type_Weir) = "Weir"
     End Sub
 
     ''' <summary>

@@ -373,7 +373,7 @@ Public Class RadialGateClass
 
     Public ReadOnly Property TopElev() As Single
         Get
-            If cGateType = 0 Then
+            If cGateType = type_Radial Then
                 ' With the 60° lip angle above and Arc 60, cos(120°) = -0.5, so TopElev = 2 + 1.5
                 ' = 3.5. MaxElev for the same gate is 5.
                 TopElev = cTrunnionHeight - Math.Cos((GateLipAngle_Theta + cArc) * Math.PI / 180.0#) * cRadius
@@ -385,7 +385,7 @@ Public Class RadialGateClass
 
     Public ReadOnly Property MaxElev() As Single
         Get
-            If cGateType = 0 Then
+            If cGateType = type_Radial Then
                 MaxElev = cTrunnionHeight + cRadius
             Else
                 MaxElev = MyCheck.UpstreamSection.MaxDepth
@@ -395,7 +395,7 @@ Public Class RadialGateClass
 
     Public ReadOnly Property GateHeight() As Single
         Get
-            If cGateType = 0 Then
+            If cGateType = type_Radial Then
                 ' Example: Radius 3, TrunnionHeight 2 and Arc 60 give asin(2/3) ≈ 41.8° and
                 ' sin(18.2°) ≈ 0.312, so GateHeight ≈ 2.94. TrunnionHeight must not exceed Radius,
                 ' or Asin returns NaN.
@@ -410,7 +410,7 @@ Public Class RadialGateClass
         Set(ByVal Value As Single)
             ' Type 1 accepts any value. Other types keep the old opening unless 0 <= value <
             ' TrunnionHeight + Radius.
-            If GateType = 1 Then
+            If GateType = type_Slide Then
                 cGateOpening = Value
             ElseIf Value >= 0.0! And Value < cTrunnionHeight + cRadius Then
                 cGateOpening = Value
@@ -444,7 +444,7 @@ Public Class RadialGateClass
 
     Public ReadOnly Property GateLipAngle_Theta() As Single
         Get
-            If GateType = 0 Then
+            If GateType = type_Radial Then
                 ' Example: TrunnionHeight 2, Radius 3 and opening 0.5 give acos(0.5) = 60°. If
                 ' |TrunnionHeight - opening| exceeds Radius, Acos returns NaN.
                 GateLipAngle_Theta = Math.Acos((cTrunnionHeight - cGateOpening) / cRadius) * 180 / Math.PI
@@ -605,18 +605,18 @@ Public Class RadialGateClass
     Private Function CcSealAdjusted(ByVal CCsharp As Single) As Single 'passed current Cc-Sharp
         Dim CC As Single
         Select Case cGateType
-            Case 0 'radial tainter gate
+            Case type_Radial 'radial tainter gate
                 Select Case SealType
-                    Case 0
+                    Case seal_Sharp
                         CC = CCsharp
                     ' With a sharp-edge value of 0.6165, SealType 1 gives about 0.6025 and
                     ' SealType 2 about 0.6073.
-                    Case 1
+                    Case seal_HardRubberBar
                         CC = CCsharp * 1.449897 - 0.29133
-                    Case 2
+                    Case seal_MusicNote
                         CC = CCsharp * 0.878166 + 0.0659
                 End Select
-            Case 1
+            Case type_Slide
                 'Armco gate(4)
                 CC = CCsharp
         End Select

@@ -20,7 +20,7 @@ Public Class SectionClass
         Get
             ' Slope applies only to the trapezoid (Shape 1). For other shapes it reads as 0 but
             ' stays stored.
-            If cShape = 1 Then
+            If cShape = shape_Trapezoid Then
                 Return cZslope
             Else
                 Return 0
@@ -34,9 +34,9 @@ Public Class SectionClass
     Public ReadOnly Property FlowArea() As Single
         Get
             Select Case cShape
-                Case 0
+                Case shape_Rectangle
                     Return BottomWidth * Depth
-                Case 1
+                Case shape_Trapezoid
                     ' Example: width 2, slope 1.5, depth 1 gives 3.5.
                     Return (BottomWidth + Z * Depth) * Depth
             End Select
@@ -48,9 +48,9 @@ Public Class SectionClass
     Public ReadOnly Property WettedPerimeter() As Single
         Get
             Select Case cShape
-                Case 0
+                Case shape_Rectangle
                     Return BottomWidth + 2 * Depth
-                Case 1
+                Case shape_Trapezoid
                     ' Each sloped side is Depth*sqrt(1+Z^2). The example gives 5.61.
                     Return BottomWidth + 2 * Depth * Math.Sqrt(1 + Z ^ 2)
             End Select
@@ -61,9 +61,9 @@ Public Class SectionClass
     Public ReadOnly Property TopWidth() As Single
         Get
             Select Case cShape
-                Case 0
+                Case shape_Rectangle
                     Return BottomWidth
-                Case 1
+                Case shape_Trapezoid
                     Return BottomWidth + 2 * Depth * Z
             End Select
             Return 0
