@@ -240,12 +240,11 @@ Partial Public Class MainForm
 
     'Added in Aug 2011
     Private Sub ComputeRatingTable()
-        Dim Gatelist As RadialGateClass
         Dim GateOpening() As Single 'Hold the original gate opening as iteration loops are performed
         Dim OriginalSetQ(RGate.ThisCheck.Gates.Count - 1) As Single 'Hold the original discharge as iteration loops are performed
 
         Dim y1, y3 As Single
-        Dim i, j, k, m, n As Integer
+        Dim i, j, k, n As Integer
         ReDim GateOpening(RGate.ThisCheck.Gates.Count - 1) 'buffer to hold original gate openings
         Dim OldY1, OldY3 As Single
         OldY1 = RGate.ThisCheck.UpstreamSection.Depth

@@ -1015,7 +1015,7 @@ Public Class RadialGateClass
             '   Returns -1 if not in subm range
             Dim ItLimit As Integer = 10
             Dim MaxIT As Integer = 100
-            Dim Junk As Single, Err As Single
+            Dim Err As Single
             Dim Flood As Boolean
 
             RGate.GateSubmergedFlow2011Counter = RGate.GateSubmergedFlow2011Counter + 1
@@ -1030,7 +1030,6 @@ Public Class RadialGateClass
             If Q = 0.0! Then Q = FreeFlow
 
             y3 = MyCheck.TailwaterDepth
-            Junk = y3 - p3
 
             FlowModule = "Orifice"
             y2 = yj
@@ -1080,7 +1079,6 @@ Public Class RadialGateClass
             '   Returns -1 if not in subm range
             Dim ItLimit As Integer = 10
             Dim MaxIT As Integer = 100
-            Dim Junk As Single
             Dim Flood As Boolean
 
             RGate.GateSubmergedWeir2011Counter = RGate.GateSubmergedWeir2011Counter + 1
@@ -1093,7 +1091,6 @@ Public Class RadialGateClass
             If Q = 0.0! Then Q = FreeFlow
 
             y3 = MyCheck.TailwaterDepth
-            Junk = y3 - p3
 
             FlowModule = "Weir"
             ' Critical depth over a free weir, two thirds of the head.
@@ -1136,14 +1133,14 @@ Public Class RadialGateClass
             Dim FreeMom As Single
             Dim FloodFlag As Boolean
             Dim Large_it As Boolean = True
-            Dim Junk As Single, it As Integer
+            Dim SavedY3 As Single, it As Integer
             Dim l_Lim As Single
             Dim m1, m2, m3, m4, m5 As Single
             Dim s_Sub_Lim, s_Sub_lim1, s_Sub_Lim_L As Single
             Dim s_pt1, s_pt2, s_pt3, s_pt4, s_pt5 As Single
             '********************************************************************************************
             it = 0
-            Junk = y3
+            SavedY3 = y3
             y2 = yj
             ye = yj
             Q = QFF
@@ -1234,7 +1231,7 @@ Public Class RadialGateClass
                     If it > 50.0! Then FloodFlag = True
                 Loop Until Math.Abs(m3 - (m2 + m4) / 2.0!) < 0.0000001! Or FloodFlag Or Large_it
                 s_Sub_Lim = s_pt3
-                y3 = Junk
+                y3 = SavedY3
             End If
 
             If Large_it Then
@@ -1254,7 +1251,7 @@ Public Class RadialGateClass
                     End If
                     If it > 50.0! Then FloodFlag = True
                 Loop Until Math.Abs(l_Lim - s_Sub_Lim) / s_Sub_Lim < 0.0000001! Or FloodFlag
-                y3 = Junk
+                y3 = SavedY3
                 If FloodFlag Then
                     Q = -1.0!
                     Exit Property
@@ -1801,7 +1798,7 @@ Public Class RadialGateClass
             ' calculates pressure force on walls upstream of gates, upstream of piers,
             ' downstream of gates, and downstream of piers (not covered in existing
             ' algorithms as of .98 Sept 1981)
-            Dim Px, Py, Pw, d, ADepth As Single
+            Dim Px, Py, d, ADepth As Single
             ' Same 0.643 weighting toward the tailwater as WallForceCoef.
             ADepth = 0.643! * y3 + (1.0! - 0.643!) * (y2 + p3)
             If MyCheck.Gates.Count = 1 Or MyCheck.PiersExtendThruTailwater Then
