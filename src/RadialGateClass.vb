@@ -1831,33 +1831,33 @@ Public Class RadialGateClass
             ' Computes momentum of water passing through downstream gate
             '   structure.  PierWidth and wall widths on left and right
             '   sides of discontinuity are assumed equal.
-            Dim DepthB, PearsWidthA, View, Vb, RB, CdragB, VIEB, MomentumBA, MomentumBB, wallwidth As Single
+            Dim DepthB, PierWidthA, View, Vb, RB, CdragB, VIEB, MomentumBA, MomentumBB, wallwidth As Single
             'For obstruction widths, see mcheck.pas
-            Dim AvgPierHeight As Single 'PearsHeight
+            Dim AvgPierHeight As Single 'PierHeight
             Dim ResultantDepth As Single
 
             DepthB = MyCheck.TailwaterDepth
             If MyCheck.Gates.Count = 1 Then
-                PearsWidthA = 0.0!
+                PierWidthA = 0.0!
                 AvgPierHeight = 0.0!
             ElseIf MyCheck.PiersExtendThruTailwater Then
-                PearsWidthA = 0.0!
+                PierWidthA = 0.0!
                 AvgPierHeight = (DepthB + y2) / 2.0!
                 If (GateNum <> 1) And (GateNum <> MyCheck.Gates.Count) Then AvgPierHeight = AvgPierHeight * 2.0!
             Else
-                PearsWidthA = 0.5 * (LeftPierWidth + RightPierWidth)
+                PierWidthA = 0.5 * (LeftPierWidth + RightPierWidth)
                 AvgPierHeight = 0.0!
             End If
 
             If GateNum = 1 Or GateNum = MyCheck.Gates.Count Then
-                PearsWidthA = PearsWidthA + 0.5 * (MyCheck.DownstreamSection.BottomWidth - MyCheck.TotalWidth)
+                PierWidthA = PierWidthA + 0.5 * (MyCheck.DownstreamSection.BottomWidth - MyCheck.TotalWidth)
                 wallwidth = MyCheck.DownstreamSection.Z
                 ' Sloped wall length over the average depth, scaled by sqrt(1 + Z²).
                 ResultantDepth = (DepthB + y2) / 2.0! * Math.Sqrt(1.0 + wallwidth ^ 2)
                 If MyCheck.Gates.Count = 1 Then
                     wallwidth = wallwidth * 2.0!
                     ResultantDepth = ResultantDepth * 2.0!
-                    PearsWidthA = PearsWidthA * 2.0!
+                    PierWidthA = PierWidthA * 2.0!
                 End If
             Else
                 wallwidth = 0.0!
@@ -1867,12 +1867,12 @@ Public Class RadialGateClass
             ' Downstream flow area per gate: gate plus obstruction width, plus half of the
             ' side-slope term Z·d/2. Example: B 2, obstruction 0.5, Z 1.5 and depth 1.2 give 1.2 ×
             ' (2.5 + 0.9) = 4.08.
-            View = DepthB * (GateWidth + PearsWidthA + wallwidth * DepthB / 2.0!)
+            View = DepthB * (GateWidth + PierWidthA + wallwidth * DepthB / 2.0!)
             VIEB = Q / View
             RB = (Vb + VIEB) / 2.0!
-            CdragB = ResultantDepth + AvgPierHeight + PearsWidthA + GateWidth
+            CdragB = ResultantDepth + AvgPierHeight + PierWidthA + GateWidth
             MomentumBA = 1.015! * Q * VIEB
-            MomentumBB = (GateWidth + PearsWidthA) * Gravity * DepthB ^ 2 / 2.0! + wallwidth * Gravity * DepthB ^ 3 / 6.0!
+            MomentumBB = (GateWidth + PierWidthA) * Gravity * DepthB ^ 2 / 2.0! + wallwidth * Gravity * DepthB ^ 3 / 6.0!
 
             ' Drag over length L3 uses the squared mean of the jet and downstream velocities,
             ' times the wetted obstruction length.
@@ -1890,7 +1890,7 @@ Public Class RadialGateClass
             Dim DepthB, CDB, CVB, VsB, VeB, RB, BMB, MomentumBBB, MomentumBFS, ratio As Single
             Dim CdragSB, CdragSB2, factor As Single
             Dim ResultantDepthS, ResultantDepthB As Single
-            Dim wall_t1, PearsWidthA As Single
+            Dim wall_t1, PierWidthA As Single
             Dim AvgPierHeightUpstream, AvgPierHeightDownstream As Single
             ratio = 0.7!
             ' beta3 is set here as a side effect.
@@ -1899,11 +1899,11 @@ Public Class RadialGateClass
             '   pier section properties so that shape coefficient can be computed using a weighted average
             DepthB = MyCheck.TailwaterDepth
             If MyCheck.Gates.Count = 1 Then
-                PearsWidthA = 0.0!
+                PierWidthA = 0.0!
                 AvgPierHeightUpstream = 0.0!
                 AvgPierHeightDownstream = 0.0!
             ElseIf MyCheck.PiersExtendThruTailwater Then
-                PearsWidthA = 0.0!
+                PierWidthA = 0.0!
                 AvgPierHeightUpstream = y2
                 AvgPierHeightDownstream = DepthB
                 If (GateNum <> 1) And (GateNum <> MyCheck.Gates.Count) Then
@@ -1911,13 +1911,13 @@ Public Class RadialGateClass
                     AvgPierHeightDownstream = AvgPierHeightDownstream * 2.0!
                 End If
             Else
-                PearsWidthA = 0.5 * (LeftPierWidth + RightPierWidth)
+                PierWidthA = 0.5 * (LeftPierWidth + RightPierWidth)
                 AvgPierHeightUpstream = 0.0!
                 AvgPierHeightDownstream = 0.0!
             End If
             ' (1.5) Determine average height of walls over the depth of the pier
             If GateNum = 1 Or GateNum = MyCheck.Gates.Count Then
-                PearsWidthA = PearsWidthA + 0.5 * (MyCheck.DownstreamSection.BottomWidth - MyCheck.TotalWidth)
+                PierWidthA = PierWidthA + 0.5 * (MyCheck.DownstreamSection.BottomWidth - MyCheck.TotalWidth)
                 wall_t1 = MyCheck.DownstreamSection.Z
                 ' Compute both upstream and downstream average wall heights as these will be passed to the shape coefficient function
                 '   Note that the shape coefficient takes a weighted average of pier and wall heights
@@ -1927,22 +1927,22 @@ Public Class RadialGateClass
                     wall_t1 = wall_t1 * 2.0!
                     ResultantDepthB = ResultantDepthB * 2.0!
                     ResultantDepthS = ResultantDepthS * 2.0!
-                    PearsWidthA = PearsWidthA * 2.0!
+                    PierWidthA = PierWidthA * 2.0!
                 End If
             Else
                 wall_t1 = 0.0!
 
             End If
             ' (2) Determine velocities and coefficients used to compute force due to pressure
-            CDB = y2 * (GateWidth + PearsWidthA + wall_t1 * y2 / 2.0!)
-            CVB = DepthB * (GateWidth + PearsWidthA + wall_t1 * DepthB / 2.0!)
+            CDB = y2 * (GateWidth + PierWidthA + wall_t1 * y2 / 2.0!)
+            CVB = DepthB * (GateWidth + PierWidthA + wall_t1 * DepthB / 2.0!)
             VsB = Q / CDB
             VeB = Q / CVB
-            CdragSB = AvgPierHeightUpstream + ResultantDepthB + PearsWidthA + GateWidth
-            CdragSB2 = AvgPierHeightDownstream + ResultantDepthS + PearsWidthA + GateWidth
+            CdragSB = AvgPierHeightUpstream + ResultantDepthB + PierWidthA + GateWidth
+            CdragSB2 = AvgPierHeightDownstream + ResultantDepthS + PierWidthA + GateWidth
 
             BMB = beta3 * Q * VeB
-            MomentumBBB = (GateWidth + PearsWidthA) * Gravity * DepthB ^ 2 / 2.0! + wall_t1 * Gravity * DepthB ^ 3 / 6.0!
+            MomentumBBB = (GateWidth + PierWidthA) * Gravity * DepthB ^ 2 / 2.0! + wall_t1 * Gravity * DepthB ^ 3 / 6.0!
             MomentumBFS = C_Drag * L3 * ((1.0! - ratio) * CdragSB * VsB ^ 2 + ratio * CdragSB2 * VeB ^ 2) / 2.0
 
             ' Averages the upstream and downstream obstruction lengths.
