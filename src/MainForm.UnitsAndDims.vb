@@ -3,9 +3,6 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
-    Private d As Integer
-#Region "Windows Form Designer generated code "
-#End Region
     Private Sub MenuAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuAbout.Click
         ' Shown modally, so the main window waits until the About form closes.
         Dim f As New SplashForm
