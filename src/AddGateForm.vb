@@ -6,7 +6,7 @@ Public Class AddGateForm
     Private clsDefaultGate As Integer
 
     Private Sub AddGateForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        TextBox_NumGatesToAdd.Text = CStr(1)
+        TextBox_NumGatesToAdd.Text = "1"
         Dim GatesAvailable As Boolean = (RGate.ThisCheck.Gates.Count > 0)
         GroupBox1.Enabled = GatesAvailable
         Label2.Enabled = GatesAvailable
@@ -21,7 +21,7 @@ Public Class AddGateForm
         TextBox_GateNum.Text = CStr(DefaultGate)
         Select Case DefaultGate
             Case 1 To RGate.ThisCheck.Gates.Count : Exit Select
-            Case Else : TextBox_GateNum.Text = CStr(1)
+            Case Else : TextBox_GateNum.Text = "1"
         End Select
 
         ' A radio choice from an earlier showing is kept. Last is used only when none is checked.
