@@ -1029,8 +1029,6 @@ Public Class RadialGateClass
             Q = QFF 'use free flow as guess
             If Q = 0.0! Then Q = FreeFlow
 
-            y3 = MyCheck.TailwaterDepth
-
             FlowModule = "Orifice"
             y2 = yj
             ye = yj
@@ -1089,8 +1087,6 @@ Public Class RadialGateClass
 
             Q = QFF 'use free flow as guess
             If Q = 0.0! Then Q = FreeFlow
-
-            y3 = MyCheck.TailwaterDepth
 
             FlowModule = "Weir"
             ' Critical depth over a free weir, two thirds of the head.
@@ -1458,7 +1454,6 @@ Public Class RadialGateClass
                 If 1.5 * ComputedGateOpening > MyCheck.UpstreamSection.Depth - p1 - EntranceLoss Then ComputedGateOpening = 0.0!
                 Exit Property
             End If
-            y3 = MyCheck.TailwaterDepth
             beta2 = MomentumDistribution
             If InputMomentum2011 > ExitMomentum2011 Then
                 ComputedGate2011 = GateOpening
@@ -2057,7 +2052,6 @@ Public Class RadialGateClass
 
         Dim st1, st2, ty_New, InMom, omega As Single, j As Integer
         Dim stj As Single
-        y3 = MyCheck.TailwaterDepth
         stj = y2
 
         j = 0

@@ -129,10 +129,26 @@ Public Class JobTests
             Next
             Assert.EndsWith(TrimmedFormat(ThisCheck.SubmergedFlow2011 * QF, "0.000") & " m^3/s", shown)
 
+            ' A siphon loss raises the tailwater once: less flows, the same on each click, and the
+            ' entered depth stays.
+            Dim unraised As Single = ThisCheck.TotalComputedFlow, raised As Single
+            ThisCheck.SiphonK = 0.0000025
+            f.Button_ComputeFlow2011.PerformClick()
+            shown = f.TextBox_QResults.Text
+            For Each gate As RadialGateClass In ThisCheck.Gates
+                Assert.True(gate.Qresult > 0)
+                raised += gate.Qresult
+            Next
+            Assert.True(raised < unraised)
+            Assert.Equal(7, ThisCheck.DownstreamSection.Depth)
+            f.Button_ComputeFlow2011.PerformClick()
+            Assert.Equal(shown, f.TextBox_QResults.Text)
+
             ' The step below a gate pushes back on the water passing it.
             ThisCheck.PiersExtendThruTailwater = True
             Assert.True(CSng(CallPrivate(ThisCheck.Gates(1), "get_WallForce")) > 0)
         Finally
+            ThisCheck.SiphonK = 0
             Done(f)
         End Try
     End Sub
